@@ -1,0 +1,51 @@
+Partial Class Options
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControlSettings As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageGeneral As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageTabs As System.Windows.Forms.TabPage
+    Friend WithEvents PanelBottom As System.Windows.Forms.Panel
+    Friend WithEvents ButtonApply As System.Windows.Forms.Button
+    Friend WithEvents ButtonOK As System.Windows.Forms.Button
+    Friend WithEvents ButtonCancel As System.Windows.Forms.Button
+    Friend WithEvents PanelTop As System.Windows.Forms.Panel
+    Friend WithEvents TabPageFavorites As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageWarnings As System.Windows.Forms.TabPage
+    Friend WithEvents CheckBoxInlineAutoComplete As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonSelectFavoriteFolder As System.Windows.Forms.Button
+    Friend WithEvents TextBoxStartupFolder As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBoxHideMenuBar As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxAutoUpdateNotify As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButtonLeft As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonRight As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxTabTitle As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents LabelNewConnection As System.Windows.Forms.Label
+    Friend WithEvents TextBoxDisconnected As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxConnected As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxConnecting As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxNewConnection As System.Windows.Forms.TextBox
+    Friend WithEvents NumericUpDownLimitTitleLength As System.Windows.Forms.NumericUpDown
+    Friend WithEvents CheckBoxLimitTitleLength As System.Windows.Forms.CheckBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxFavoritesAutoConnect As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxWarningClosingTab As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxWarningClosingApp As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPageSysKeys As System.Windows.Forms.TabPage
+    Friend WithEvents ComboBoxSysKeyFirstKeyStroke As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelFirstKeyStroke As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxShowNotificationSysKey As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxUseSysKeyShortcuts As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabelShowSysKeys As System.Windows.Forms.LinkLabel
+    Friend WithEvents CheckBoxRemoveFromMRUOnFailure As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxSavePasswords As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxFavoriteOnStartup As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonResetToDefault As System.Windows.Forms.Button
+    Friend WithEvents ButtonResetToClassic As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+End Class

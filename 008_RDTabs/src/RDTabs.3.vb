@@ -1,0 +1,6 @@
+Imports Microsoft.VisualBasic.ApplicationServices
+
+Partial Public Class RDTabs
+    Inherits System.Windows.Forms.Form
+
+End Class
