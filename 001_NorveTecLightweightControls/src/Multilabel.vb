@@ -136,6 +136,30 @@ Public Class Multilabel
     End Sub
 
     ''' <summary>
+    ''' Puts line breaks into the text so that each line fits the width; the paint code draws
+    ''' without word breaking. A word wider than the width stands on a line of its own.
+    ''' </summary>
+    Private Function LineWrapText(ByVal text As String, ByVal font As Font, ByVal flags As TextFormatFlags, ByVal width As Integer) As String
+        If String.IsNullOrEmpty(text) OrElse width <= 0 Then Return text
+        If font Is Nothing Then font = Me.Font
+        Dim lines As New List(Of String)
+        For Each paragraph As String In text.Replace(vbCrLf, vbLf).Split(CChar(vbLf))
+            Dim line As String = ""
+            For Each word As String In paragraph.Split(" "c)
+                Dim candidate As String = CStr(IIf(line.Length = 0, word, line & " " & word))
+                If line.Length > 0 AndAlso TextRenderer.MeasureText(candidate, font, New Size(Integer.MaxValue, Integer.MaxValue), flags).Width > width Then
+                    lines.Add(line)
+                    line = word
+                Else
+                    line = candidate
+                End If
+            Next
+            lines.Add(line)
+        Next
+        Return String.Join(vbCrLf, lines.ToArray())
+    End Function
+
+    ''' <summary>
     ''' Each add attaches one more set of handlers and each removal detaches one. An item added
     ''' twice therefore triggers every handler twice.
     ''' </summary>
