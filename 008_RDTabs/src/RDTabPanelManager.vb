@@ -448,7 +448,7 @@ Public Class RDTabPanelManager
         End If
     End Sub
     Private Sub PageGroupSplitter1_CloseAllTabsExceptActive(sender As Object, e As NorveTec.TabPanel.TabCloseDetachEventArgs) Handles PageGroupSplitter1.CloseAllTabsExceptActive
-        If My.Settings.WarnBeforeClosingAllTabsInATabPane AndAlso MessageBox.Show("Are you sure you want to close all tabs (except the active tab) in this tab pane?", "Closing Tabs: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+        If My.Settings.WarnBeforeClosingAllTabsExceptActiveTabInATabPane AndAlso MessageBox.Show("Are you sure you want to close all tabs (except the active tab) in this tab pane?", "Closing Tabs: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             e.Cancel = True
         End If
     End Sub

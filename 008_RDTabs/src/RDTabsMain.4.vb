@@ -429,7 +429,6 @@ ItemPlaced:
 
     End Sub
 
-    Public Delegate Sub StartNewTabsFromCommandLineOnMainThreadDelegate(ByVal cmdline As ReadOnlyCollection(Of String))
     Public Sub StartNewTabsFromCommandLineOnMainThread(ByVal cmdline As ReadOnlyCollection(Of String))
 
         ' Can be called from another thread. Invoke runs the tabs on the form's thread and waits
@@ -495,7 +494,7 @@ ItemPlaced:
 
     End Function
 
-    Private Sub RDTabs_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub RDTabs_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Settings are saved before the prompt, so they persist even when closing is cancelled.
         My.Settings.Save()
@@ -522,7 +521,7 @@ ItemPlaced:
 
     End Sub
 
-    Private Sub RDTabs_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDTabs_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim breadcrumbs As New StringBuilder()
 
@@ -618,7 +617,7 @@ ItemPlaced:
     ''' <summary>
     ''' ResizeEnd fires once the user finishes dragging, so only the final size is stored.
     ''' </summary>
-    Private Sub RDTabs_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDTabs_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         'remember window position and size
         If My.Application.FinishedLoading Then
             My.Settings.WindowWidth = Me.Width
@@ -630,7 +629,7 @@ ItemPlaced:
     ''' A minimized state is never stored, so the window doesn't start minimized. With the taskbar
     ''' entry off, minimizing hides the window and leaves only the tray icon.
     ''' </summary>
-    Private Sub RDTabs_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDTabs_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         'remember window state
         If My.Application.FinishedLoading AndAlso Me.WindowState <> FormWindowState.Minimized Then
             My.Settings.WindowState = Me.WindowState
@@ -643,7 +642,7 @@ ItemPlaced:
     ''' A minimized window reports a position far off-screen (-32000), which is saved here; the
     ''' range check in RDTabs_Load then rejects it at the next start.
     ''' </summary>
-    Private Sub RDTabs_Move(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RDTabs_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move
         'remember window position
         If My.Application.FinishedLoading Then
             My.Settings.WindowX = Me.Left

@@ -118,7 +118,7 @@ Public Class RDPConnectionProperties
     End Property
 
     Private Shared Function Protect(ByVal pwd As String) As String
-        If String.IsNullOrEmpty(pwd) Then Return ""
+        If Not SavePasswords OrElse String.IsNullOrEmpty(pwd) Then Return ""
         Return Convert.ToBase64String(ProtectedData.Protect(Text.Encoding.UTF8.GetBytes(pwd), Nothing, DataProtectionScope.CurrentUser))
     End Function
 
@@ -162,7 +162,7 @@ Public Class RDPConnectionProperties
         DisplayCursorBlinking = present : DisplayCursorShadows = present
         DisplayDesktopComposition = present : DisplayFontSmoothing = present
         CacheBitmaps = present : AutoReconnect = present : DisableCompression = present
-
+        NetworkLevelAuthentication = present
         TSGatewayEnabled = present : TSGatewayAutoDetect = present : TSGatewayBypassForLocal = present
         If present Then
             DesktopDisplayMode = Enums.DisplayMode.ResolutionLimited
