@@ -7,7 +7,7 @@ Imports Microsoft.VisualBasic
 Public Class UserToken
     Implements System.IDisposable
 
-    Private Declare Auto Function LogonUser Lib "advapi32.dll" (ByRef lpszUsername As String, ByRef lpszDomain As String, ByRef lpszPassword As String, ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Boolean
+    Private Declare Auto Function LogonUser Lib "advapi32.dll" (ByVal lpszUsername As String, ByVal lpszDomain As String, ByVal lpszPassword As String, ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Boolean
     Public Declare Auto Function CloseHandle Lib "kernel32.dll" (ByVal handle As IntPtr) As Boolean
 
     Const LOGON32_LOGON_INTERACTIVE As Integer = 2
