@@ -10,7 +10,7 @@ Public Class SplashScreen
         title.Dock = DockStyle.Fill
         title.TextAlign = ContentAlignment.MiddleCenter
         title.Font = New Font(Me.Font.FontFamily, 16)
-        title.Text = "RD Tabs" & vbNewLine & "Loading..."
+        title.Text = Application.ProductName & vbNewLine & "Loading..."
         Me.Controls.Add(title)
         Me.BackColor = SystemColors.Window
         Me.ClientSize = New Size(300, 120)
