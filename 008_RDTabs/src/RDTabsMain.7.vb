@@ -266,7 +266,7 @@ Partial Public Class RDTabsMain
             For Each rdp In _defaultConnections
                 incr += 1
 
-                Me.TabManagerMain.CreateTab(CType(Nothing, NorveTec.TabPanel.Page), True, _
+                Me.TabManagerMain.CreateTab(Nothing, True, _
                     rdp, _autoStartDefaultConnections, False, False)
                 sb.AppendLine("TimerPostLoadOptions_Tick: Opening default connection (" & incr.ToString & ").")
             Next
