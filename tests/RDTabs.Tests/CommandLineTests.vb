@@ -5,6 +5,14 @@ Imports RDTabs
 ''' <summary>The command line as RDTabsMain hands it to CommandLine at start and when a launch is forwarded.</summary>
 Public Class CommandLineTests
 
+    ''' <summary>The window's first start fills the settings that have no default, as before any later launch.</summary>
+    Public Sub New()
+        If RDTabs.My.MySettings.Default.DefaultConnection Is Nothing OrElse RDTabs.My.MySettings.Default.MRUServers Is Nothing Then
+            Using w As New MainWindow()
+            End Using
+        End If
+    End Sub
+
     Private Shared Function Run(ParamArray args As String()) As CommandLine
         Dim cl As New CommandLine(New ReadOnlyCollection(Of String)(args))
         cl.ProcessCommandLine()
@@ -46,9 +54,6 @@ Public Class CommandLineTests
 
     <Fact>
     Public Sub ExportedSettingsAreImportedBack()
-        ' The window's first start fills the settings that have no default (the server history among them).
-        Using w As New MainWindow()
-        End Using
         Dim settings As RDTabs.My.MySettings = RDTabs.My.MySettings.Default
         Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         settings.MRULength = 33
