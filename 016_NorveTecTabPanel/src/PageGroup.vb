@@ -23,7 +23,6 @@ Public Class PageGroup
         Me.Controls.Add(Me._strip)
         AddHandler Me._strip.Paint, AddressOf Me.Strip_Paint
         AddHandler Me._strip.MouseUp, AddressOf Me.Strip_MouseUp
-        AddHandler Me._strip.MouseDoubleClick, AddressOf Me.Strip_MouseDoubleClick
         Me._tabMenu.Items.Add("&Close Tab", Nothing, Sub() Me._menuPage.Close(True, True))
         Me._tabMenu.Items.Add("&Detach Tab (Floating)", Nothing, Sub() Me.Fire("DetachTabRequested", New TabCloseDetachEventArgs(Me._menuPage, False)))
         Me._paneMenu.Items.Add("&New Tab", Nothing, Sub() Me.Fire("AddTabRequested", EventArgs.Empty))
@@ -279,13 +278,13 @@ Public Class PageGroup
     End Sub
 
     ''' <summary>
-    ''' Left: select, close glyph, "+". Middle: close if the host allows. Right: tab or pane menu.
+    ''' Left: select, close glyph, "+" or the empty strip to add. Middle: close if the host allows. Right: tab or pane menu.
     ''' </summary>
     Private Sub Strip_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim rects As List(Of Rectangle) = Me.TabRects()
         Dim i As Integer = rects.FindIndex(Function(r) r.Contains(e.Location))
         If i < 0 Then
-            If e.Button = MouseButtons.Left AndAlso Me.PlusRect().Contains(e.Location) Then Me.Fire("AddTabRequested", EventArgs.Empty)
+            If e.Button = MouseButtons.Left Then Me.Fire("AddTabRequested", EventArgs.Empty)
             If e.Button = MouseButtons.Right Then Me.ShowPaneMenu(e.Location)
             Exit Sub
         End If
@@ -300,15 +299,6 @@ Public Class PageGroup
             Case MouseButtons.Right
                 Me.ShowTabMenu(p, e.Location)
         End Select
-    End Sub
-
-    ''' <summary>
-    ''' A double click on the empty part of the strip opens a new tab.
-    ''' </summary>
-    Private Sub Strip_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs)
-        If e.Button = MouseButtons.Left AndAlso Not Me.PlusRect().Contains(e.Location) AndAlso Not Me.TabRects().Exists(Function(r) r.Contains(e.Location)) Then
-            Me.Fire("AddTabRequested", EventArgs.Empty)
-        End If
     End Sub
 #End Region
 End Class
