@@ -74,7 +74,7 @@ Public Class FloatingTab
         End If
 
         ' pass rest of the system messages to original window procedure
-        MyBase.WndProc(m)
+        If Not Me.IsDisposed Then MyBase.WndProc(m) ' docking closed the window; Mono's handling reads its handle
     End Sub
 
     'Setup new floating tabs

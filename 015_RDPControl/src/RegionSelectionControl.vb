@@ -62,10 +62,12 @@ Public Class RegionSelectionControl
         Dim o As Point = Me.ImageOrigin()
         Dim src As Rectangle = Rectangle.Intersect(New Rectangle(_selection.X - o.X, _selection.Y - o.Y, _selection.Width, _selection.Height), New Rectangle(Point.Empty, Me.BackgroundImage.Size))
         If src.Width > 0 AndAlso src.Height > 0 Then
-            Using bmp As New Bitmap(src.Width, src.Height), g As Graphics = Graphics.FromImage(bmp)
+            ' The clipboard keeps the bitmap (Mono reads it whenever the clipboard is asked), so it is not disposed.
+            Dim bmp As New Bitmap(src.Width, src.Height)
+            Using g As Graphics = Graphics.FromImage(bmp)
                 g.DrawImage(Me.BackgroundImage, New Rectangle(0, 0, src.Width, src.Height), src, GraphicsUnit.Pixel)
-                Clipboard.SetImage(bmp)
             End Using
+            Clipboard.SetImage(bmp)
         End If
         Me.Close()
     End Sub

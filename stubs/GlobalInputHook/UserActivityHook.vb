@@ -20,6 +20,7 @@ Public Class UserActivityHook
 
     Private _mouse As Boolean
     Private _keyboard As Boolean
+    Private _thread As Threading.Thread
 
     Public Sub New(ByVal installMouseHook As Boolean, ByVal installKeyboardHook As Boolean)
         Start(installMouseHook, installKeyboardHook)
@@ -41,10 +42,13 @@ Public Class UserActivityHook
     ' The filter is in the list once while either hook is on.
     Private Sub Install()
         Application.RemoveMessageFilter(Me)
+        _thread = Threading.Thread.CurrentThread
         If _mouse OrElse _keyboard Then Application.AddMessageFilter(Me)
     End Sub
 
     Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        ' Mono keeps one filter list for the whole process, .NET one per thread: only the installing thread counts.
+        If Threading.Thread.CurrentThread IsNot _thread Then Return False
         Select Case m.Msg
             Case WM_KEYDOWN, WM_SYSKEYDOWN, WM_KEYUP, WM_SYSKEYUP
                 If Not _keyboard Then Return False
