@@ -16,6 +16,11 @@ Public Class MainWindow
     Private ReadOnly _thread As Thread
 
     Public Sub New(ParamArray args As String())
+        ' A test reads no RDTabs.exe.config: the update and error-report servers are pointed at this machine here.
+        If Not RDTabs.My.MySettings.Default.UpdateURL.StartsWith("http://127.0.0.1") Then
+            RDTabs.My.MySettings.Default("UpdateURL") = "http://127.0.0.1:8765/tech/tools/rdtabs/checkver.aspx"
+            RDTabs.My.MySettings.Default("ErrorReportURL") = "http://127.0.0.1:8765/tech/tools/ErrorReport.aspx"
+        End If
         Dim ready As New ManualResetEvent(False)
         _thread = New Thread(Sub()
                                  SetCommandLine(args)
@@ -96,8 +101,10 @@ Public Class MainWindow
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        RDTabs.My.MySettings.Default.WarnClosingApplication = False
-        Ui(Sub() Form.Close())
+        Ui(Sub()
+               RDTabs.My.MySettings.Default.WarnClosingApplication = False
+               Form.Close()
+           End Sub)
         _thread.Join(10000)
     End Sub
 
