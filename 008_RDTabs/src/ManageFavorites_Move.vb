@@ -94,6 +94,17 @@ Public Class ManageFavorites_Move
 
 #Region "Supporting Functions"
 
+    ''' <summary>
+    ''' Callers read the chosen folder after ShowDialog returns. Mono destroys the dialog's handles
+    ''' at that point, and a TreeView without a handle reports no selected node, so the selection is
+    ''' handed back to the tree once its handle is gone.
+    ''' </summary>
+    Protected Overrides Sub DestroyHandle()
+        Dim chosen As TreeNode = TreeViewFolders.SelectedNode
+        MyBase.DestroyHandle()
+        TreeViewFolders.SelectedNode = chosen
+    End Sub
+
     Private Sub ReloadTreeView()
 
         Dim RootFolder As TreeNodeFolder
