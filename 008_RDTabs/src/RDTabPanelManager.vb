@@ -30,6 +30,7 @@ Public Class RDTabPanelManager
     ''' </summary>
     Private _floatedTabsAreActive As Boolean = False
     Private _lastCreatedPage As NorveTec.TabPanel.Page = Nothing
+    Private _closingAllTabs As Boolean = False
     Private _isThisPanelActivated As Boolean = False
     Private _hasTSGatewayWarningHappened As Boolean = False
 
@@ -178,6 +179,15 @@ Public Class RDTabPanelManager
                 sb.AppendLine("RDTabPanelManager.CreateTab: Check if tab should be left unbound.")
                 If leaveTabUnbound = True Then
                     sb.AppendLine("RDTabPanelManager.CreateTab: Tab is left unbound - returning.")
+                    ' A tab asked to connect connects once the caller has placed it in its pane.
+                    If connectNow Then
+                        Dim connectInPane As EventHandler = Nothing
+                        connectInPane = Sub()
+                                            RemoveHandler newPage.ParentChanged, connectInPane
+                                            newRDPConn.CallConnect()
+                                        End Sub
+                        AddHandler newPage.ParentChanged, connectInPane
+                    End If
                     Return newPage
                 Else
                     sb.AppendLine("RDTabPanelManager.CreateTab: Tab is NOt left unbound.")
@@ -300,7 +310,7 @@ Public Class RDTabPanelManager
     Private Sub FloatingTab_TabClosing(sender As Object, e As NorveTec.TabPanel.TabCloseDetachEventArgs)
         ' Setting e.Cancel stops the close. The prompt appears only when the setting is on and the
         ' tab is connected.
-        If My.Settings.WarnClosingTab AndAlso e.ThisPage IsNot Nothing AndAlso e.ThisPage.RDPRef IsNot Nothing AndAlso e.ThisPage.RDPRef.IsConnected AndAlso MessageBox.Show("This tab is currently connected to a remote computer.  Are you sure you want to disconnect from the active session and close this tab?", "Closing Tab: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+        If Not Me._closingAllTabs AndAlso My.Settings.WarnClosingTab AndAlso e.ThisPage IsNot Nothing AndAlso e.ThisPage.RDPRef IsNot Nothing AndAlso e.ThisPage.RDPRef.IsConnected AndAlso MessageBox.Show("This tab is currently connected to a remote computer.  Are you sure you want to disconnect from the active session and close this tab?", "Closing Tab: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             e.Cancel = True
         End If
     End Sub
@@ -436,7 +446,7 @@ Public Class RDTabPanelManager
     End Sub
 
     Private Sub PageGroupSplitter1_CloseTab(sender As Object, e As NorveTec.TabPanel.TabCloseDetachEventArgs) Handles PageGroupSplitter1.CloseTab
-        If My.Settings.WarnClosingTab AndAlso e.ThisPage IsNot Nothing AndAlso e.ThisPage.RDPRef IsNot Nothing AndAlso e.ThisPage.RDPRef.IsConnected AndAlso MessageBox.Show("This tab is currently connected to a remote computer.  Are you sure you want to disconnect from the active session and close this tab?", "Closing Tab: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+        If Not Me._closingAllTabs AndAlso My.Settings.WarnClosingTab AndAlso e.ThisPage IsNot Nothing AndAlso e.ThisPage.RDPRef IsNot Nothing AndAlso e.ThisPage.RDPRef.IsConnected AndAlso MessageBox.Show("This tab is currently connected to a remote computer.  Are you sure you want to disconnect from the active session and close this tab?", "Closing Tab: Are you sure?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             e.Cancel = True
         End If
     End Sub
@@ -986,9 +996,12 @@ Public Class RDTabPanelManager
         For Each p As NorveTec.TabPanel.Page In Me._openPages
             tmp.Add(p)
         Next
+        ' The user has answered for every tab, so no tab asks again as it closes.
+        Me._closingAllTabs = True
         For Each p As NorveTec.TabPanel.Page In tmp
             p.Close(True, True)
         Next
+        Me._closingAllTabs = False
     End Sub
 
     Public Function ActivePanePageCount() As Integer

@@ -32,7 +32,7 @@ Public NotInheritable Class ToolStripMenuItem_Folder
     End Sub
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-        If keyData = Keys.Apps OrElse keyData = (Keys.Shift Or Keys.F10) Then
+        If Me.Selected AndAlso (keyData = Keys.Apps OrElse keyData = (Keys.Shift Or Keys.F10)) Then
             ShowChoices(True)
             Return True
         End If

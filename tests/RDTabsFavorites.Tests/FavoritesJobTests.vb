@@ -188,6 +188,48 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
+    ''' <summary>J23, J24: a favorite, and each favorite of a folder, opened in a new pane connect there.</summary>
+    <Fact>
+    Public Sub FavoritesOpenedInANewPaneConnect()
+        Dim a As Net.Sockets.TcpListener = MainWindow.StartServer(), b As Net.Sockets.TcpListener = MainWindow.StartServer(), c As Net.Sockets.TcpListener = MainWindow.StartServer()
+        Seed("PaneLab", "pa", Port(a))
+        Seed("PaneLab", "pb", Port(b))
+        Dim pc As RDPConnectionProperties = Seed("", "pc", Port(c))
+        Settings.Favorites_AutoConnect = True
+        Using w As New MainWindow()
+            w.Ui(Sub() w.Form.FavoriteHandler_Launch(Nothing, New RDPFavorites.EventArgsLaunchFavorite(pc, RDPFavorites.EventArgsLaunchFavorite.RDPOpenWhere.NewTabAndPaneToTheRight, False)))
+            w.WaitFor(Function() c.Pending())
+            Dim folder As RDPFavorites.ToolStripMenuItem_Folder = CType(MenuItem(w, "PaneLab"), RDPFavorites.ToolStripMenuItem_Folder)
+            w.Ui(Sub() w.Form.FolderHandler_Launch(folder, New RDPFavorites.EventArgsLaunchFolder(folder.EncodedFolderPath, RDPFavorites.EventArgsLaunchFolder.RDPOpenWhere.NewTabAndPaneBelow, False)))
+            w.WaitFor(Function() a.Pending() AndAlso b.Pending())
+            Assert.Equal(4, w.Ui(Function() w.Form.NumberOfOpenTabs))
+        End Using
+    End Sub
+
+    ''' <summary>J23: Shift+F10 in the favorites menu offers the choices of the selected favorite, and they open it.</summary>
+    <Fact>
+    Public Sub KeyboardChoicesOpenTheSelectedFavorite()
+        Dim first As Net.Sockets.TcpListener = MainWindow.StartServer(), second As Net.Sockets.TcpListener = MainWindow.StartServer()
+        Seed("", "keyfav1", Port(first))
+        Seed("", "keyfav2", Port(second))
+        Settings.Favorites_AutoConnect = True
+        Using w As New MainWindow()
+            Dim item As ToolStripItem = MenuItem(w, "keyfav2")
+            ' Mono's ToolStrip offers a dialog key to each of its items in turn; the choices are the newest menu shown.
+            Dim choice As ToolStripItem = w.Ui(Function()
+                                                   w.Form.FavoritesToolStripMenuItem.ShowDropDown()
+                                                   item.Select()
+                                                   GetType(ToolStrip).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(item.Owner, {Keys.Shift Or Keys.F10})
+                                                   Dim strips As List(Of WeakReference) = CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), List(Of WeakReference))
+                                                   Dim menu As ContextMenuStrip = strips.Select(Function(r) TryCast(r.Target, ContextMenuStrip)).Last(Function(m) m IsNot Nothing AndAlso m.Visible)
+                                                   Return menu.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Open in a new tab")
+                                               End Function)
+            w.Ui(Sub() choice.PerformClick())
+            w.WaitFor(Function() second.Pending())
+            Assert.False(first.Pending())
+        End Using
+    End Sub
+
     ''' <summary>J26: a favorite's edit renames it; the editor's link shows and copies its folder path.</summary>
     <Fact>
     Public Sub EditFavoriteRenamesItAndCopiesItsFolderPath()

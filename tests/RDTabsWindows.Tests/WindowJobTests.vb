@@ -299,22 +299,29 @@ Public Class WindowJobTests
     End Sub
 
     <Fact>
-    Public Sub CloseAllTabsEverywhereClosesPanesAndFloatingTabs()
+    Public Sub CloseAllTabsEverywhereAsksOnceAndClosesPanesAndFloatingTabs()
+        Dim server = MainWindow.StartServer()
         Using w As New MainWindow()
             Settings.WarnBeforeClosingAllTabsEverywhere = True
-            w.Ui(Sub()
-                     w.Form.InNewPaneToTheRightToolStripMenuItem.PerformClick()
-                     w.Form.DetachedFloatingToolStripMenuItem.PerformClick()
-                 End Sub)
-            Assert.Equal(3, w.Ui(Function() w.Form.NumberOfOpenTabs))
-            w.UiLater(Sub() w.Form.CloseAllTabsAndTabPanesToolStripMenuItem.PerformClick())
-            w.Press(w.WaitForForm("MessageBoxForm"), "Yes")
-            ' Three tabs are cached; the new tab of the emptied root takes one of them back.
-            w.WaitFor(Function() FormOf("FloatingTab") Is Nothing AndAlso w.Form.NumberOfOpenTabs = 1)
-            Assert.Equal(2, w.Ui(Function() w.Form.NumberOfCachedTabs))
+            Settings.WarnClosingTab = True
+            w.Ui(Sub() w.Form.InNewPaneToTheRightToolStripMenuItem.PerformClick())
+            Using docked = ConnectedTab(w, server)
+                w.Ui(Sub() Tabs(w).CreateNewFloatingTab(New RDPProp.RDPConnectionProperties With {.ServerName = "127.0.0.1", .RDPPort = CType(server.LocalEndpoint, Net.IPEndPoint).Port}, True))
+                Using floating = server.AcceptTcpClient()
+                    w.WaitFor(Function() CType(FormOf("FloatingTab"), FloatingTab).GetPage().RDPRef.IsConnected)
+                    Assert.Equal(4, w.Ui(Function() w.Form.NumberOfOpenTabs))
+                    w.UiLater(Sub() w.Form.CloseAllTabsAndTabPanesToolStripMenuItem.PerformClick())
+                    w.Press(w.WaitForForm("MessageBoxForm"), "Yes")
+                    ' The connected tabs ask nothing more. Four tabs are cached; the new tab of the emptied root takes one back.
+                    w.WaitFor(Function() FormOf("FloatingTab") Is Nothing AndAlso w.Form.NumberOfOpenTabs = 1)
+                    Assert.Null(w.Ui(Function() FormOf("MessageBoxForm")))
+                    Assert.Equal(3, w.Ui(Function() w.Form.NumberOfCachedTabs))
+                End Using
+            End Using
             Assert.False(w.Ui(Function() Tabs(w).PageGroupSplitter1.IsSplit))
             Assert.Equal(1, w.Ui(Function() Tabs(w).FindFirstPageGroup().Pages.Count))
         End Using
+        server.Stop()
     End Sub
 
 End Class
