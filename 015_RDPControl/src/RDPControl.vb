@@ -22,7 +22,8 @@ Public Class RDPControl
     Private ReadOnly _editor As New RDPControlPropertyEditor() With {.Location = New Point(8, 8)}
     Private ReadOnly _editorPanel As New Panel() With {.Dock = DockStyle.Fill, .AutoScroll = True}
     Private ReadOnly _strip As New ToolStrip() With {.Dock = DockStyle.Bottom, .GripStyle = ToolStripGripStyle.Hidden}
-    Private ReadOnly _message As New ToolStripLabel()
+    ''' <summary>Why the last attempt or session ended; it stays on the strip while buttons go to the overflow.</summary>
+    Private ReadOnly _message As New ToolStripLabel() With {.Overflow = ToolStripItemOverflow.Never}
     Private ReadOnly _btnConnect, _btnReconnect, _btnDisconnect, _btnSave, _btnCapture, _btnRegion As ToolStripButton
     Private ReadOnly _fullMask As New RDPConnectionProperties()
     Private _autoDetect As Boolean

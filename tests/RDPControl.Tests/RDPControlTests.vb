@@ -85,7 +85,8 @@ Public Class RDPControlTests
     End Sub
 
     <Fact>
-    Public Sub ClosedPortRaisesBadConnectionAfterTheRedials()
+    Public Sub ClosedPortRaisesBadConnectionAfterTheRedialsAndShowsWhy()
+        _rdp.Size = New Size(745, 480) ' a tab of the main window at its default width
         Me.Load()
         _listener.Stop()
         _rdp.CallConnect()
@@ -93,6 +94,9 @@ Public Class RDPControlTests
         Assert.Equal({"127.0.0.1"}, _bad)
         Assert.Equal(3, _attempts)
         Assert.False(_rdp.HasEverConnected)
+        ' The reason is on the tab's tool strip itself, not in its overflow menu.
+        Dim reason As ToolStripItem = _rdp.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "The remote computer could not be reached.")
+        Assert.Equal(ToolStripItemPlacement.Main, reason.Placement)
     End Sub
 
     <Fact>
