@@ -92,14 +92,21 @@ Public Class RDPControl
         Me.UpdateToolStripAndMenus(False)
     End Sub
 
-    ''' <summary>Creates the Remote Desktop client; the stand-in offers one client class, of version 6.</summary>
+    ''' <summary>Creates the Remote Desktop client; a detected version is read from the version the client reports.</summary>
     Private Sub InitAxControl()
         Try
             _ax = New AxMSTSCLib.AxMsRdpClient6()
         Catch ex As Exception
             Throw New RDPNotRegisteredException("No Remote Desktop client could be created.", ex)
         End Try
-        If _autoDetect Then _version = Enums.RDPVersionType.Server2008_RDP6
+        If _autoDetect Then
+            Select Case Val(_ax.Version)
+                Case Is >= 6 : _version = Enums.RDPVersionType.Server2008_RDP6
+                Case Is >= 5.2 : _version = Enums.RDPVersionType.Server2003_RDP52
+                Case Is >= 5.1 : _version = Enums.RDPVersionType.XP_RDP51
+                Case Else : _version = Enums.RDPVersionType.Win2000_RDP5
+            End Select
+        End If
         _ax.Dock = DockStyle.Fill
         _ax.Visible = False
         Me.Controls.Add(_ax)

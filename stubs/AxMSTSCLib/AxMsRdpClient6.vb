@@ -38,9 +38,10 @@ Public Class AxMsRdpClient6
     Public ReadOnly Property SecuredSettings2 As New MSTSCLib.IMsRdpClientSecuredSettings()
     Public ReadOnly Property TransportSettings As New MSTSCLib.IMsRdpClientTransportSettings()
 
+    ''' <summary>The client version, "major.minor…": MSTSC_VERSION when set, else "6.0 (stand-in)".</summary>
     Public ReadOnly Property Version As String
         Get
-            Return "6.0 (stand-in)"
+            Return If(Environment.GetEnvironmentVariable("MSTSC_VERSION"), "6.0 (stand-in)")
         End Get
     End Property
 

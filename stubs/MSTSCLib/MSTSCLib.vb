@@ -32,6 +32,7 @@ End Class
 Public Class IMsRdpClientTransportSettings
     Public Property GatewayHostname As String
     Public Property GatewayUsageMethod As UInteger
-    ''' <summary>The stand-in has no gateway of its own, but accepts the setting like a client that supports one.</summary>
-    Public ReadOnly Property GatewayIsSupported As Boolean = True
+    ''' <summary>The stand-in has no gateway of its own, but accepts the setting like a client that supports one, unless
+    ''' MSTSC_GATEWAY_SUPPORTED is 0.</summary>
+    Public ReadOnly Property GatewayIsSupported As Boolean = Environment.GetEnvironmentVariable("MSTSC_GATEWAY_SUPPORTED") <> "0"
 End Class

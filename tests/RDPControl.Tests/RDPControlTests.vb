@@ -142,4 +142,25 @@ Public Class RDPControlTests
         _rdp.RaiseTitleBarChanged()
         Assert.Equal("(127.0.0.1)", _title)
     End Sub
+
+    <Fact>
+    Public Sub VersionAndGatewayWarningFollowWhatTheClientReports()
+        Assert.Equal(Enums.RDPVersionType.Server2008_RDP6, _rdp.RDPVersion)
+        Environment.SetEnvironmentVariable("MSTSC_VERSION", "5.1.2600")
+        Environment.SetEnvironmentVariable("MSTSC_GATEWAY_SUPPORTED", "0")
+        Try
+            Using older As New RDPControl.RDPControl()
+                Assert.Equal(Enums.RDPVersionType.XP_RDP51, older.RDPVersion)
+                Dim warnings As Integer = 0
+                AddHandler older.TSGatewayDisableWarning, Sub(s, e) warnings += 1
+                older.Reset("x", New RDPConnectionProperties() With {.ServerName = "127.0.0.1"})
+                Assert.Equal(0, warnings)
+                older.Reset("x", New RDPConnectionProperties() With {.ServerName = "127.0.0.1", .TSGatewayEnabled = True})
+                Assert.Equal(1, warnings)
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("MSTSC_VERSION", Nothing)
+            Environment.SetEnvironmentVariable("MSTSC_GATEWAY_SUPPORTED", Nothing)
+        End Try
+    End Sub
 End Class
