@@ -113,11 +113,12 @@ Partial Public Class RDTabsMain
         'in all instances, check if we already have a cached update, and show the update button if so
         If My.Settings.Update_LastUpdateReady Then
             ' This method runs off the UI thread, so the button must be shown through Invoke on
-            ' the control's thread. Invoke needs the control's handle to exist.
+            ' the window's thread. The hidden button has no handle yet, and Mono runs an Invoke on
+            ' a control without one at once, on this thread, so the window's own Invoke is used.
             Dim d As New EnableAndVisibleUpdateButtonDelegate(AddressOf EnableAndVisibleUpdateButton)
             ' This is reached on every run, including throttled ones, so an update cached by an
             ' earlier check keeps showing the button.
-            PictureBoxUpdate.Invoke(d)
+            Me.Invoke(d)
         End If
     End Sub
 
@@ -126,6 +127,9 @@ Partial Public Class RDTabsMain
             ' The timer is stopped so the tooltip and balloon are shown once, not on every later
             ' tick. Options restarts it when auto-check stays on.
             TimerAutoCheck.Stop()
+            ' Mono does not move a hidden anchored control with its parent, so the button is placed again beside the
+            ' tab-selector icon, as far from it as the designer put it.
+            PictureBoxUpdate.Left = PictureBoxTabSelector.Left - (_locationUpdate - _locationThumbnails)
             PictureBoxUpdate.BringToFront()
             PictureBoxUpdate.Enabled = True
             PictureBoxUpdate.Visible = True

@@ -113,6 +113,14 @@ Public Class ToolsTests
             Using w As New MainWindow()
                 w.WaitFor(Function() w.Form.PictureBoxUpdate.Visible)
                 Assert.Equal(url.Replace("/tech/tools/", "/setup.exe"), Settings.Update_LastUpdateURL)
+                ' The button sits left of the tab-selector icon, clear of the address box, and belongs to the window's
+                ' thread, whose message loop takes its clicks.
+                w.Ui(Sub()
+                         Dim b As PictureBox = w.Form.PictureBoxUpdate
+                         Assert.True(b.Right <= w.Form.PictureBoxTabSelector.Left AndAlso Not b.Bounds.IntersectsWith(w.Form.ComboBoxConnectToNewTab.Bounds))
+                         Assert.Same(b, b.Parent.GetChildAtPoint(New Point(b.Left + 5, b.Top + 5)))
+                         Assert.False(b.InvokeRequired)
+                     End Sub)
                 w.UiLater(Sub() w.Form.PictureBoxUpdate.GetType().GetMethod("OnMouseClick", Flags).Invoke(w.Form.PictureBoxUpdate, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)}))
                 Assert.Contains("You can manually download the update at this URL:" & vbNewLine & Settings.Update_LastUpdateURL, CloseBox(w))
             End Using
