@@ -89,7 +89,9 @@ Public Class ThumbnailChooser
             End Using
         Else
             ' Mono's X11 windows keep no pixels where they are off-screen, so the page paints itself instead.
-            DirectCast(obj, Control).DrawToBitmap(shot, New Rectangle(0, 0, width, height))
+            Using g As Graphics = Graphics.FromImage(shot)
+                PaintWithChildren(DirectCast(obj, Control), g, Point.Empty)
+            End Using
         End If
         source.Dispose()
 
@@ -106,6 +108,20 @@ Public Class ThumbnailChooser
         If isActive Then _activeIndex = _items.Count
         _items.Add(item)
         _panel.Controls.Add(item)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's DrawToBitmap paints the control alone, and a tool strip's items only at the bitmap's origin, so each
+    ''' control paints into a bitmap of its own, drawn at its place, and its visible children follow, back to front.
+    ''' </summary>
+    Private Shared Sub PaintWithChildren(ByVal c As Control, ByVal g As Graphics, ByVal at As Point)
+        Using own As New Bitmap(Math.Max(1, c.Width), Math.Max(1, c.Height))
+            c.DrawToBitmap(own, New Rectangle(Point.Empty, c.Size))
+            g.DrawImageUnscaled(own, at)
+        End Using
+        For i As Integer = c.Controls.Count - 1 To 0 Step -1
+            If c.Controls(i).Visible Then PaintWithChildren(c.Controls(i), g, at + CType(c.Controls(i).Location, Size))
+        Next
     End Sub
 
     Public Sub SetKeyboardSelectedItemToActiveItem()

@@ -32,6 +32,20 @@ Public Class ThumbnailChooserTests
     End Sub
 
     <Fact>
+    Public Sub ThumbnailShowsThePageWithItsChildren()
+        Using form As New Form, chooser As New ThumbnailChooser With {.Dock = DockStyle.Fill, .ThumbnailSize = New Size(120, 80)}, page As Panel = NewPanel(Color.Red)
+            page.Controls.Add(New Panel With {.BackColor = Color.Blue, .Location = New Point(60, 40), .Size = New Size(60, 40)})
+            form.Controls.Add(chooser)
+            form.Show()
+            chooser.AddThumbnail(page, page.CreateGraphics, "page", 120, 80, True)
+            Dim item As ThumbnailItem = chooser.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of ThumbnailItem)().Single()
+            Dim image As Bitmap = CType(GetType(ThumbnailItem).GetField("_image", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(item), Bitmap)
+            Assert.Equal(Color.Red.ToArgb(), image.GetPixel(20, 20).ToArgb())
+            Assert.Equal(Color.Blue.ToArgb(), image.GetPixel(90, 60).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EscRaisesClosing()
         Using chooser As New ThumbnailChooser
             chooser.CreateControl()
