@@ -84,7 +84,7 @@ Public Class RDTabPanelManager
         Else
             Dim newPage As NorveTec.TabPanel.Page = Me.CreateTab(Nothing, False, prop, False, True, isTabConsideredNew)
             PageGroupSplitter1_DetachTabRequested(Me, New NorveTec.TabPanel.TabCloseDetachEventArgs(newPage, False))
-            newPage.RDPRef.CallConnect()
+            If connectNow Then newPage.RDPRef.CallConnect()
             Return newPage
         End If
     End Function
