@@ -31,7 +31,20 @@ Public Class Multilabel
             ' WithEvents. Nothing clears the current list instead of leaving the property
             ' empty.
             If Not value Is Nothing Then
+                If Not _items Is Nothing Then
+                    For Each oldItem As MultilabelItem In _items
+                        RemoveHandler oldItem.Invalidate, AddressOf Item_Invalidate
+                        RemoveHandler oldItem.BringThisItemToFront, AddressOf Item_BringThisItemToFront
+                        RemoveHandler oldItem.SendThisItemToBack, AddressOf Item_SendThisItemToBack
+                    Next
+                End If
                 _items = value
+                For Each newItem As MultilabelItem In _items
+                    AddHandler newItem.Invalidate, AddressOf Item_Invalidate
+                    AddHandler newItem.BringThisItemToFront, AddressOf Item_BringThisItemToFront
+                    AddHandler newItem.SendThisItemToBack, AddressOf Item_SendThisItemToBack
+                Next
+                Me.Invalidate()
             Else
                 If _items Is Nothing Then
                     _items = New LightweightControlList(Of MultilabelItem)
@@ -128,8 +141,16 @@ Public Class Multilabel
                         ' The fill comes first so the outline stays on top. The outline
                         ' reaches one pixel further right and down than the fill: a 10 x 5
                         ' rectangle at 0,0 fills x 0 to 9 but outlines x 0 to 10.
-                        If item.BackColor <> Color.Transparent Then e.Graphics.FillRectangle(New SolidBrush(item.BackColor), item.Rectangle)
-                        If item.ForeColor <> Color.Transparent Then e.Graphics.DrawRectangle(New Pen(item.ForeColor), item.Rectangle)
+                        If item.BackColor <> Color.Transparent Then
+                            Using fillBrush As New SolidBrush(item.BackColor)
+                                e.Graphics.FillRectangle(fillBrush, item.Rectangle)
+                            End Using
+                        End If
+                        If item.ForeColor <> Color.Transparent Then
+                            Using outlinePen As New Pen(item.ForeColor)
+                                e.Graphics.DrawRectangle(outlinePen, item.Rectangle)
+                            End Using
+                        End If
                 End Select
             End If
         Next
