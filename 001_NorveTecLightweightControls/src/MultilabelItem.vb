@@ -136,7 +136,7 @@ Public Class MultilabelItem
         End Get
         Set(ByVal value As Boolean)
             _visible = value
-            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(Me.Rectangle, False))
+            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(New System.Drawing.Rectangle(_rectangle.X, _rectangle.Y, _rectangle.Width + 1, _rectangle.Height + 1), False))
         End Set
     End Property
 
@@ -156,7 +156,7 @@ Public Class MultilabelItem
         End Get
         Set(ByVal value As Color)
             _foreColor = value
-            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(Me.Rectangle, False))
+            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(New System.Drawing.Rectangle(_rectangle.X, _rectangle.Y, _rectangle.Width + 1, _rectangle.Height + 1), False))
         End Set
     End Property
 
@@ -176,7 +176,7 @@ Public Class MultilabelItem
         End Get
         Set(ByVal value As Color)
             _backColor = value
-            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(Me.Rectangle, False))
+            RaiseEvent Invalidate(Me, New Invalidate_EventArgs(New System.Drawing.Rectangle(_rectangle.X, _rectangle.Y, _rectangle.Width + 1, _rectangle.Height + 1), False))
         End Set
     End Property
 
