@@ -81,8 +81,8 @@ Public Class RDInfo
 
     Private Declare Unicode Function WTSShutdownSystem Lib "wtsapi32.dll" Alias "WTSShutdownSystem" (ByVal hServer As IntPtr, ByVal ShutdownFlags As Long) As Integer
 
-    Private Declare Unicode Function WTSQuerySessionInformation Lib "wtsapi32.dll" Alias "WTSQuerySessionInformation" (ByVal hServer As Integer, ByVal SessionId As Integer, ByVal InfoClass As WTS_INFO_CLASS, ByRef ppBuffer As IntPtr, ByRef pBytesReturned As Integer) As Integer
-    Private Declare Unicode Function WinStationQueryInformation Lib "winsta.dll" Alias "WinStationQueryInformation" (ByVal hServer As Integer, ByVal SessionId As Integer, ByVal WinInfoClass As WINSTATION_INFO_CLASS, ByRef pWinStaBuffer As WINSTATIONINFORMATIONW, ByVal WinStationStructureLength As UInteger, ByRef pBytesReturned As Integer) As Boolean
+    Private Declare Unicode Function WTSQuerySessionInformation Lib "wtsapi32.dll" Alias "WTSQuerySessionInformation" (ByVal hServer As IntPtr, ByVal SessionId As Integer, ByVal InfoClass As WTS_INFO_CLASS, ByRef ppBuffer As IntPtr, ByRef pBytesReturned As Integer) As Integer
+    Private Declare Unicode Function WinStationQueryInformation Lib "winsta.dll" Alias "WinStationQueryInformation" (ByVal hServer As IntPtr, ByVal SessionId As Integer, ByVal WinInfoClass As WINSTATION_INFO_CLASS, ByRef pWinStaBuffer As WINSTATIONINFORMATIONW, ByVal WinStationStructureLength As UInteger, ByRef pBytesReturned As Integer) As Boolean
 
     ''' <summary>
     ''' Zero means no server is open. The query and session methods pass it on without checking.
@@ -253,16 +253,18 @@ Public Class RDInfo
 
             pSess = pSessionInfo
 
-            For i As Integer = 0 To count - 1
-                sessionInfo(i) = CType(Marshal.PtrToStructure(pSess, GetType(WTS_SESSION_INFO)), WTS_SESSION_INFO)
-                ' Entries lie back to back in native memory. On a 32-bit process each is 12 bytes
-                ' (id, string pointer, state), so entry 2 starts at base + 24.
-                pSess = New IntPtr(pSess.ToInt32 + Marshal.SizeOf(GetType(WTS_SESSION_INFO)))
-            Next
-
-            ' Safe to free here because PtrToStructure has already copied each station name into a
-            ' managed string. Moving this above the loop would read freed memory.
-            WTSFreeMemory(pSessionInfo)
+            Try
+                For i As Integer = 0 To count - 1
+                    sessionInfo(i) = CType(Marshal.PtrToStructure(pSess, GetType(WTS_SESSION_INFO)), WTS_SESSION_INFO)
+                    ' Entries lie back to back in native memory. On a 32-bit process each is 12 bytes
+                    ' (id, string pointer, state), so entry 2 starts at base + 24.
+                    pSess = New IntPtr(pSess.ToInt64 + Marshal.SizeOf(GetType(WTS_SESSION_INFO)))
+                Next
+            Finally
+                ' Safe to free here because PtrToStructure has already copied each station name into a
+                ' managed string. Moving this above the loop would read freed memory.
+                WTSFreeMemory(pSessionInfo)
+            End Try
 
             ReDim _sessions(count - 1)
 
@@ -359,7 +361,7 @@ Public Class RDInfo
         Try
             ' Style, timeout and bWait False make the call return at once, and pResponse is not
             ' read. A Nothing title or message throws, which is reported as RDSendMessageFailed.
-            If Not WTSSendMessage(_serverHandle, ses, title, CType(title.Length, UInteger), msg, CType(msg.Length, UInteger), 0, 0, pResponse, False) Then
+            If Not WTSSendMessage(_serverHandle, ses, title, CType(title.Length * 2, UInteger), msg, CType(msg.Length * 2, UInteger), 0, 0, pResponse, False) Then
                 Throw New RDSendMessageFailed
             End If
         Catch ex As Exception

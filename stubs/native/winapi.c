@@ -10,15 +10,13 @@
    - advapi32 LogonUser and kernel32 CloseHandle: the Windows logon service; only the account in USERTOKEN_ACCOUNT
      ("DOMAIN\user:password" or "user:password") logs on.
    Under Mono every string here is UTF-8, even those of Declare Unicode (Mono marshals their LPTStr as UTF-8, and
-   reads Marshal.PtrToStringAuto and CharSet.Auto struct strings as UTF-8 too). Buffers lie below 2^31 (MAP_32BIT)
-   because RDInfo walks them with IntPtr.ToInt32. */
+   reads Marshal.PtrToStringAuto and CharSet.Auto struct strings as UTF-8 too). */
 #define _GNU_SOURCE
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
 #include <stdint.h>
 #include <time.h>
-#include <sys/mman.h>
 
 typedef int BOOL;
 
@@ -72,17 +70,9 @@ static void load(void)
     if (f) fclose(f);
 }
 
-static void *alloc32(size_t n)
-{
-    size_t *p = mmap(NULL, n + 16, PROT_READ | PROT_WRITE, MAP_PRIVATE | MAP_ANONYMOUS | MAP_32BIT, -1, 0);
-    if (p == MAP_FAILED) return NULL;
-    *p = n + 16;
-    return (char *)p + 16;
-}
-
 void WTSFreeMemory(void *m)
 {
-    if (m) munmap((char *)m - 16, *(size_t *)((char *)m - 16));
+    free(m);
 }
 
 /* A server handle is 1 + the index of the first line naming that server. */
@@ -114,7 +104,7 @@ int WTSEnumerateSessions(intptr_t server, int reserved, int version, struct wts_
     struct wts_session_info *a;
     char *text;
     if (server <= 0 || server > nsessions) return 0;
-    a = alloc32(nsessions * (sizeof *a + 256));
+    a = malloc(nsessions * (sizeof *a + 256));
     if (!a) return 0;
     text = (char *)(a + nsessions);
     for (i = 0; i < nsessions; i++) {
@@ -129,11 +119,11 @@ int WTSEnumerateSessions(intptr_t server, int reserved, int version, struct wts_
     return 1;
 }
 
-int WTSQuerySessionInformation(int server, int id, int infoClass, char **buffer, int *bytes)
+int WTSQuerySessionInformation(intptr_t server, int id, int infoClass, char **buffer, int *bytes)
 {
     struct session *s = find(server, id);
     const char *v = !s ? NULL : infoClass == 5 ? s->user : infoClass == 7 ? s->domain : infoClass == 10 ? s->client : NULL;
-    if (!v || !(*buffer = alloc32(strlen(v) + 1))) return 0;
+    if (!v || !(*buffer = malloc(strlen(v) + 1))) return 0;
     strcpy(*buffer, v);
     *bytes = strlen(v) + 1;
     return 1;
@@ -146,7 +136,7 @@ struct winstation_info {
 
 #define FILETIME(t) (((int64_t)(t) + 11644473600LL) * 10000000LL)
 
-BOOL WinStationQueryInformation(int server, int id, int infoClass, struct winstation_info *info, unsigned length, int *bytes)
+BOOL WinStationQueryInformation(intptr_t server, int id, int infoClass, struct winstation_info *info, unsigned length, int *bytes)
 {
     struct session *s = find(server, id);
     if (!s || infoClass != 8 || length < sizeof *info) return 0;
