@@ -40,9 +40,12 @@ Public Class UserToken
         Return UserLogon(username.Trim("\"c), domain.Trim("\"c), password)
     End Function
     Public Function UserLogon(ByVal username As String, ByVal domain As String, ByVal password As String) As IntPtr
-        ' On success LogonUser writes the new handle into _token, which this object owns and
+        ' On success the new handle replaces any earlier one in _token, which this object owns and
         ' closes in Dispose.
-        If LogonUser(username, domain, password, LOGON32_LOGON_INTERACTIVE, LOGON32_PROVIDER_DEFAULT, Me._token) Then
+        Dim newToken As IntPtr = IntPtr.Zero
+        If LogonUser(username, domain, password, LOGON32_LOGON_INTERACTIVE, LOGON32_PROVIDER_DEFAULT, newToken) Then
+            If Me._token <> IntPtr.Zero Then CloseHandle(Me._token)
+            Me._token = newToken
             Return Me._token
         Else
             Return IntPtr.Zero
