@@ -269,9 +269,9 @@ Public Class ImportRDPFile
 									Case 0
 										_conn.AuthenticationLevel = RDPProp.Enums.RDPAuthLevel.NoAuth
 									Case 1
-										_conn.AuthenticationLevel = RDPProp.Enums.RDPAuthLevel.WarnNoAuth
-									Case 2
 										_conn.AuthenticationLevel = RDPProp.Enums.RDPAuthLevel.RequireAuth
+									Case 2
+										_conn.AuthenticationLevel = RDPProp.Enums.RDPAuthLevel.WarnNoAuth
 								End Select
 							Case "autoreconnection enabled"
 								Select Case Integer.Parse(currentline(2))

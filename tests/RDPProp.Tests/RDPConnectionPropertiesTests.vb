@@ -47,7 +47,7 @@ Public Class RDPConnectionPropertiesTests
         Assert.Equal({"Admin", "CORP", "c:\tools\app.exe", "c:\tools", "gw.example"}, {p.UserName, p.DomainName, p.StartProgramPath, p.StartProgramWorkingFolder, p.TSGatewayServer})
         Assert.True(p.StartProgramAfterLogon)
         Assert.Equal({True, False, True, True, True, True}, {p.DisplayDesktopBackground, p.DisplayContentsWhileDragging, p.DisplayCursorBlinking, p.DisplayCursorShadows, p.DisplayFontSmoothing, p.DisableCompression})
-        Assert.Equal(Enums.RDPAuthLevel.RequireAuth, p.AuthenticationLevel)
+        Assert.Equal(Enums.RDPAuthLevel.WarnNoAuth, p.AuthenticationLevel)
         Assert.Equal({True, False}, {p.TSGatewayEnabled, p.TSGatewayAutoDetect})
         Assert.Equal(Enums.TSGatewayLogonMethod.StoredCredentials, p.TSGatewayLogonAuthMethod)
 
