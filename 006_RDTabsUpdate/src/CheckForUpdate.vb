@@ -50,19 +50,20 @@ Public Class CheckForUpdate
 
     Public Shared Function DoBackgroundCheck(ByVal majorVersion As Integer, ByVal minorVersion As Integer, ByVal patchLevel As Integer, ByVal updateURL As String, ByVal platform As Integer) As String
         Try
-            Dim wc As New WebClient()
+            Using wc As New WebClient()
 
-            ' Any network or parsing failure lands in the Catch, so callers can't tell a failure
-            ' from "no update".
-            Dim response As String = wc.DownloadString(New Uri(updateURL + "?currentversion=" + majorVersion.ToString() + "." + minorVersion.ToString() + "." + patchLevel.ToString() + "&silent=true" + "&pf=" + platform.ToString()))
-            If response.Length > 0 Then
-                Dim line1 As String = response.Split(" ")(0) 'NewVersion 2.1.24.0
-                If line1 = "NewVersion" Then
-                    ' Throws on a reply with no second word, which the Catch turns into "".
-                    Return response.Split(" ")(1)
+                ' Any network or parsing failure lands in the Catch, so callers can't tell a failure
+                ' from "no update".
+                Dim response As String = wc.DownloadString(New Uri(updateURL + "?currentversion=" + majorVersion.ToString() + "." + minorVersion.ToString() + "." + patchLevel.ToString() + "&silent=true" + "&pf=" + platform.ToString()))
+                If response.Length > 0 Then
+                    Dim line1 As String = response.Split(" ")(0) 'NewVersion 2.1.24.0
+                    If line1 = "NewVersion" Then
+                        ' Throws on a reply with no second word, which the Catch turns into "".
+                        Return response.Split(" ")(1)
+                    End If
                 End If
-            End If
-            Return ""
+                Return ""
+            End Using
         Catch ex As Exception
             Return ""
         End Try
