@@ -378,10 +378,18 @@ Public Class FloatingPanel
         End If
     End Sub
     Private Sub CloseAllTabsInActivePaneExceptActiveTabToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles CloseAllTabsInActivePaneExceptActiveTabToolStripMenuItem.Click
-        _tabManagerRef.ActivePage.MyParentPageGroup.CloseAllOtherTabsExceptActiveTabInThisPane()
+        If _tabManagerRef.ActivePage IsNot Nothing Then
+            If _tabManagerRef.ActivePage.MyParentPageGroup IsNot Nothing Then
+                _tabManagerRef.ActivePage.MyParentPageGroup.CloseAllOtherTabsExceptActiveTabInThisPane()
+            End If
+        End If
     End Sub
     Private Sub CloseAllTabsInActivePaneToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles CloseAllTabsInActivePaneToolStripMenuItem.Click
-        _tabManagerRef.ActivePage.MyParentPageGroup.CloseAllTabsInThisPane(True)
+        If _tabManagerRef.ActivePage IsNot Nothing Then
+            If _tabManagerRef.ActivePage.MyParentPageGroup IsNot Nothing Then
+                _tabManagerRef.ActivePage.MyParentPageGroup.CloseAllTabsInThisPane(True)
+            End If
+        End If
     End Sub
     Private Sub CloseAllTabsInThisFloatingTabPanelToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles CloseAllTabsInThisFloatingTabPanelToolStripMenuItem.Click
         Me.Close()

@@ -219,11 +219,19 @@ Partial Public Class RDTabsMain
     End Sub
 
     Private Sub CloseAllTabsInActivePaneExceptActiveTabToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllTabsInActivePaneExceptActiveTabToolStripMenuItem.Click
-        TabManagerMain.ActivePage.MyParentPageGroup.CloseAllOtherTabsExceptActiveTabInThisPane()
+        If TabManagerMain.ActivePage IsNot Nothing Then
+            If TabManagerMain.ActivePage.MyParentPageGroup IsNot Nothing Then
+                TabManagerMain.ActivePage.MyParentPageGroup.CloseAllOtherTabsExceptActiveTabInThisPane()
+            End If
+        End If
     End Sub
 
     Private Sub CloseAllTabsInActivePaneToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllTabsInActivePaneToolStripMenuItem.Click
-        TabManagerMain.ActivePage.MyParentPageGroup.CloseAllTabsInThisPane(True)
+        If TabManagerMain.ActivePage IsNot Nothing Then
+            If TabManagerMain.ActivePage.MyParentPageGroup IsNot Nothing Then
+                TabManagerMain.ActivePage.MyParentPageGroup.CloseAllTabsInThisPane(True)
+            End If
+        End If
     End Sub
 
     Private Sub ListAllSysKeysToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListAllSysKeysToolStripMenuItem.Click

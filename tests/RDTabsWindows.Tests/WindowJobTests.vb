@@ -97,6 +97,9 @@ Public Class WindowJobTests
             w.WaitFor(Function() FormOf("FloatingPanel") Is Nothing)
             Assert.Equal(1, w.Ui(Function() w.Form.NumberOfOpenTabs))
             Assert.Equal(1, w.Ui(Function() w.Form.NumberOfCachedTabs))
+            ' The active page closed with the panel, so the pane commands find no pane and do nothing.
+            w.Ui(Sub() w.Form.CloseAllTabsInActivePaneToolStripMenuItem.PerformClick())
+            Assert.Equal(1, w.Ui(Function() w.Form.NumberOfOpenTabs))
         End Using
     End Sub
 
