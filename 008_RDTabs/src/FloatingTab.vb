@@ -8,7 +8,7 @@ Public Class FloatingTab
     Public Const MF_STRING As Integer = &H0
     Public Const NEWMENU_Dock As Integer = 1069
 
-    <DllImport("user32.dll", EntryPoint:="GetSystemMenu", CallingConvention:=CallingConvention.Cdecl)> _
+    <DllImport("user32.dll", EntryPoint:="GetSystemMenu")> _
     Private Shared Function GetSystemMenu(ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
     End Function
     Private Declare Auto Function InsertMenu Lib "user32.dll" (ByVal hMenu As IntPtr, ByVal uPosition As Integer, ByVal uFlags As Integer, ByVal uIDNewItem As Integer, ByVal lpNewItem As String) As Boolean
@@ -208,6 +208,7 @@ Public Class FloatingTab
         End If
 
         MyBase.OnClosing(e)
+        If e.Cancel = True Then _isClosing = False
 
     End Sub
 

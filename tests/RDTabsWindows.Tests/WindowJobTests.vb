@@ -76,6 +76,23 @@ Public Class WindowJobTests
             Assert.Contains(p, w.Ui(Function() Tabs(w).FindFirstPageGroup().Pages))
             Assert.Equal(2, w.Ui(Function() w.Form.NumberOfOpenTabs))
             Assert.Equal(0, w.Ui(Function() w.Form.NumberOfCachedTabs))
+
+            ' A connected floating tab whose close the user refuses still docks back and closes its window.
+            Dim server = MainWindow.StartServer()
+            Settings.WarnClosingTab = True
+            Dim cp As Page = w.Ui(Function() Tabs(w).CreateNewFloatingTab(New RDPProp.RDPConnectionProperties With {.ServerName = "127.0.0.1", .RDPPort = CType(server.LocalEndpoint, Net.IPEndPoint).Port}, True))
+            Using client = server.AcceptTcpClient()
+                w.WaitFor(Function() cp.RDPRef.IsConnected)
+                ft = CType(w.WaitForForm("FloatingTab"), FloatingTab)
+                w.UiLater(Sub() ft.Close())
+                w.Press(w.WaitForForm("MessageBoxForm"), "No")
+                ' The refused close ends once the message box's loop has returned.
+                w.WaitFor(Function() FormOf("MessageBoxForm") Is Nothing)
+                Threading.Thread.Sleep(500)
+                w.Ui(Sub() ft.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ft, {Message.Create(ft.Handle, &H112, New IntPtr(1069), IntPtr.Zero)}))
+                w.WaitFor(Function() FormOf("FloatingTab") Is Nothing)
+            End Using
+            server.Stop()
         End Using
     End Sub
 
