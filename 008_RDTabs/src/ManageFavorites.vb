@@ -412,7 +412,11 @@ Public Class ManageFavorites
         If folder Is Nothing Then Exit Sub
 
         If folder.Nodes.Count > 0 Then
+            Dim subfolders As New List(Of TreeNodeFolder)
             For Each subfolder As TreeNodeFolder In folder.Nodes
+                subfolders.Add(subfolder)
+            Next
+            For Each subfolder As TreeNodeFolder In subfolders
                 Me.DeleteFolder(subfolder)
             Next
         End If

@@ -278,16 +278,18 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J28: deleting a folder, once confirmed, removes it and its favorites.</summary>
+    ''' <summary>J28: deleting a folder, once confirmed, removes it, its subfolders and their favorites.</summary>
     <Fact>
     Public Sub DeleteFolderRemovesItsFavorites()
         Using w As New MainWindow()
             Seed("DelLab\Sub", "delfav")
+            Seed("DelLab\Sub2", "delfav2")
             Dim m As ManageFavorites = OpenManager(w)
             SelectItems(w, m, {"DelLab"})
             w.Press(Open(w, m.ButtonDelete, "MessageBoxForm"), "Yes")
             w.WaitFor(Function() ChildFolder("DelLab") Is Nothing)
             Assert.Null(Favorite("delfav"))
+            Assert.Null(Favorite("delfav2"))
             w.Press(m, "Close")
         End Using
     End Sub
