@@ -187,6 +187,7 @@ Public Class MessageShow
                     ' No separator before column 80, so the line is cut hard at 79 characters.
                     result += vbNewLine + text.Substring(0, 79).Trim()
                     text = text.Substring(79).Trim()
+                    CurStat = 0
                 End If
             End If
             LastStat = CurStat
@@ -195,7 +196,7 @@ Public Class MessageShow
                 ' Find the next text that isn't spaces/tabs only
                 CurStat = text.IndexOfAny(nextStopAt, CurStat + 1)
                 ' test for vbNewLine only in one character indexing
-                If (CurStat > -1 AndAlso text(CurStat) = CChar(vbCr)) Then
+                If (CurStat > -1 AndAlso CurStat < 80 AndAlso text(CurStat) = CChar(vbCr)) Then
                     result += vbNewLine + text.Substring(0, CurStat).Trim()
                     text = text.Substring(CurStat + 1)
                     CurStat = 0
