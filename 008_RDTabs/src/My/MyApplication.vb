@@ -286,13 +286,13 @@ Partial Class MyApplication
                                 ' Each assembly is read in its own Try, so one unreadable location
                                 ' does not stop the scan.
                                 Try
-                                    If Item.Location.ToUpper.Contains("MSTSCLIB.DLL") = True Then
+                                    If Item.Location.ToUpper.Contains("MSTSCLIB.DLL") = True AndAlso Item.Location.ToUpper.Contains("AXMSTSCLIB.DLL") = False Then
                                         Dim v As FileVersionInfo = FileVersionInfo.GetVersionInfo(Item.Location)
-                                        strMstscLib = v.FileMajorPart & "." & v.FileMinorPart & "." & v.FilePrivatePart & "." & v.FileBuildPart
+                                        strMstscLib = v.FileMajorPart & "." & v.FileMinorPart & "." & v.FileBuildPart & "." & v.FilePrivatePart
                                         v = Nothing
                                     ElseIf Item.Location.ToUpper.Contains("AXMSTSCLIB.DLL") = True Then
                                         Dim v As FileVersionInfo = FileVersionInfo.GetVersionInfo(Item.Location)
-                                        strMstscAX = v.FileMajorPart & "." & v.FileMinorPart & "." & v.FilePrivatePart & "." & v.FileBuildPart
+                                        strMstscAX = v.FileMajorPart & "." & v.FileMinorPart & "." & v.FileBuildPart & "." & v.FilePrivatePart
                                         v = Nothing
                                     End If
                                 Catch
@@ -351,12 +351,12 @@ Partial Class MyApplication
                     End Try
                     _windowHandleHolders(i) = Nothing
                 End If
-                GC.Collect()
-                Try
-                    MessageBox.Show("Fatal error: out of handles")
-                Catch
-                End Try
             Next
+            GC.Collect()
+            Try
+                MessageBox.Show("Fatal error: out of handles")
+            Catch
+            End Try
             ' The application keeps running after the handles are freed.
             e.ExitApplication = False
         End If
