@@ -180,7 +180,8 @@ Public Class RDPProperties
     End Sub
     ''' <summary>
     ''' NumericUpDown.Value throws ArgumentOutOfRangeException outside its range: port 0 to 65535,
-    ''' width 200 to 1600, height 200 to 1200. For example, a stored width of 1920 fails here.
+    ''' width 200 to 1600, height 200 to 1200. A stored width or height outside its range is
+    ''' shown at the nearest limit.
     ''' </summary>
     Private Sub SetDialogFromProperties()
         NumericUpDownPort.Value = _properties.RDPPort
@@ -213,8 +214,8 @@ Public Class RDPProperties
             RadioButtonFitToWindow.Checked = False
 
             'set custom values
-            NumericUpDownWidth.Value = _properties.desktopWidth
-            NumericUpDownHeight.Value = _properties.desktopHeight
+            NumericUpDownWidth.Value = Math.Max(NumericUpDownWidth.Minimum, Math.Min(NumericUpDownWidth.Maximum, CDec(_properties.desktopWidth)))
+            NumericUpDownHeight.Value = Math.Max(NumericUpDownHeight.Minimum, Math.Min(NumericUpDownHeight.Maximum, CDec(_properties.desktopHeight)))
         End If
 
         'set which radio button is selected for the bit depth
