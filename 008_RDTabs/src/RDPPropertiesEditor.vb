@@ -224,7 +224,7 @@ Public Class RDPPropertiesEditor
                             ElseIf prop.PropertyType Is GetType(Integer) Then
                                 prop.SetValue(Me._propertiesMask, 1, Nothing) 'arbitrary value used as property mask
                             ElseIf prop.PropertyType Is GetType(UInteger) Then
-                                prop.SetValue(Me._propertiesMask, 1, Nothing) 'arbitrary value used as property mask
+                                prop.SetValue(Me._propertiesMask, 1UI, Nothing) 'arbitrary value used as property mask
                             ElseIf prop.PropertyType Is GetType(RDPProp.Enums.RDPColorDepth) Then
                                 prop.SetValue(Me._propertiesMask, RDPProp.Enums.RDPColorDepth.Depth8Bit, Nothing) 'arbitrary value used as property mask
                             ElseIf prop.PropertyType Is GetType(RDPProp.Enums.RDPAudioRedirection) Then
