@@ -91,6 +91,7 @@ Partial Public Class RDTabs
             'Rebuild the favorite menu if necessary
             RebuildFavoritesMenu()
         End If
+        dlgOrganize.Dispose()
         ' Runs on both the save and the cancel path.
         GC.Collect()
     End Sub
@@ -234,7 +235,7 @@ Partial Public Class RDTabs
         Dim dlgNewDialog As New ManageFavorites()
         ' The favorites menu is rebuilt only after the modal dialog closes, so it reflects
         ' every change made there.
-        ManageFavorites.ShowDialog()
+        dlgNewDialog.ShowDialog()
 
         'Rebuild the Favorites Menu
         RebuildFavoritesMenu()
@@ -262,6 +263,10 @@ Partial Public Class RDTabs
                 AddNewTabPage()
             End Try
 
+        End If
+        If Not TypeOf TabControlMain.SelectedTab Is RDTabPage.RDTabPage Then
+            'The placeholder tab cannot host a connection, so open a new tab
+            AddNewTabPage()
         End If
         'If the user has specified "warn closing tab if session still active" and the user wishes to
         'abort the favorite due to an active session, then exit this method
@@ -298,6 +303,7 @@ Partial Public Class RDTabs
             'On result, save default
             My.Settings.DefaultConnection = prpProperties.Properties
         End If
+        prpProperties.Dispose()
     End Sub
 
 #End Region
@@ -426,6 +432,7 @@ Partial Public Class RDTabs
         Dim objAbout As New About(My.Application.RDPVersionString & str)
 
         objAbout.ShowDialog()
+        objAbout.Dispose()
 
     End Sub
 #End Region
@@ -499,6 +506,7 @@ Partial Public Class RDTabs
             'Saving the settings
             My.Settings.TabsWidth = Decimal.ToInt32(dlgTabsWidth.NumericUpDownWidth.Value)
         End If
+        dlgTabsWidth.Dispose()
 
     End Sub
 #End Region
@@ -594,6 +602,7 @@ Partial Public Class RDTabs
         Dim lngTmp As New System.Version(System.Windows.Forms.Application.ProductVersion)
         Dim objCheck As New RDTabsUpdate.CheckForUpdate(lngTmp.Major, lngTmp.Minor, lngTmp.Build, My.Settings.UpdateURL)
         objCheck.ShowDialog()
+        objCheck.Dispose()
 
     End Sub
 

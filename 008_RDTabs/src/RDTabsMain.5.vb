@@ -326,6 +326,7 @@ Partial Public Class RDTabsMain
             My.Settings.DefaultConnection = d.Properties(Nothing)
             My.Settings.Save()
         End If
+        d.Dispose()
     End Sub
 
     Private Sub RDTabsUpdateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDTabsUpdateToolStripMenuItem.Click
@@ -333,6 +334,7 @@ Partial Public Class RDTabsMain
         ' This manual check ignores the 715-minute throttle used by the background check.
         Dim d As New RDTabsUpdate.CheckForUpdate(v.Major, v.Minor, v.Build, My.Settings.UpdateURL, My.Application.CompiledPlatform)
         d.ShowDialog()
+        d.Dispose()
     End Sub
 
     Private Sub RDTabsForumsTechnicalSupportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RDTabsForumsTechnicalSupportToolStripMenuItem.Click
@@ -438,7 +440,7 @@ Partial Public Class RDTabsMain
 
     Public Sub ManageFavoritesHandler_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim tManage As New ManageFavorites
-        ManageFavorites.ShowDialog()
+        tManage.ShowDialog()
         ' The menu is rebuilt after the dialog closes, since favorites may have been added,
         ' renamed or removed there.
         RebuildFavoritesMenu()

@@ -32,6 +32,7 @@ Partial Public Class RDTabsMain
         ' The About dialog also shows the counts of cached and open tabs.
         ShowAboutDialog = New About(RDPVerStr, Me.NumberOfCachedTabs, Me.NumberOfOpenTabs)
         ShowAboutDialog.ShowDialog()
+        ShowAboutDialog.Dispose()
     End Sub
 
     Private Sub FullScreenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FullScreenToolStripMenuItem.Click
