@@ -510,6 +510,9 @@ Public Class FloatingPanel
         ' A sticky hide takes effect only while the form is borderless, which means full screen. A
         ' request to hide in a normal window is treated as a request to show.
         Dim enable_me As Boolean = enabled And Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        Dim currentImage As Image = PictureBoxFSHideMenuBar.Image
+        Dim wasDark As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_dark
+        Dim wasLight As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_light
         If enable_me Then
             _isMenuHidden = True
             _collapse_normal = My.Resources.FS_Collapse_DN
@@ -527,12 +530,12 @@ Public Class FloatingPanel
             HideMenuBarToolStripMenuItem.Image = My.Resources.FS_Collapse
             PictureBoxFSHideMenuBar.Image = My.Resources.FS_Collapse
         End If
-        If PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse OrElse PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_DN Then
-            PictureBoxFSHideMenuBar.Image = _collapse_normal
-        ElseIf PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_dark OrElse PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_dark_DN Then
+        If wasDark Then
             PictureBoxFSHideMenuBar.Image = _collapse_dark
-        ElseIf PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_light OrElse PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_light_DN Then
+        ElseIf wasLight Then
             PictureBoxFSHideMenuBar.Image = _collapse_light
+        Else
+            PictureBoxFSHideMenuBar.Image = _collapse_normal
         End If
         TemporarilyHideMenuBar(enable_me)
     End Sub

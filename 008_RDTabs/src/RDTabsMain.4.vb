@@ -39,6 +39,9 @@ Partial Public Class RDTabsMain
         ' Hiding applies only when borderless. In a sizable window a request to hide shows the
         ' menu instead.
         Dim hide As Boolean = enabled And (Me.FormBorderStyle = FormBorderStyle.None)
+        Dim currentImage As Image = Me.PictureBoxFSHideMenuBar.Image
+        Dim wasDark As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_dark
+        Dim wasLight As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_light
 
         If hide Then
             _isMenuHidden = True
@@ -62,12 +65,12 @@ Partial Public Class RDTabsMain
             PictureBoxFSHideMenuBar.Image = My.Resources.FS_Collapse
         End If
 
-        If Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse OrElse Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_DN Then
-            Me.PictureBoxFSHideMenuBar.Image = _collapse_normal
-        ElseIf Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_dark OrElse Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_dark_DN Then
+        If wasDark Then
             Me.PictureBoxFSHideMenuBar.Image = _collapse_dark
-        ElseIf Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_light OrElse Me.PictureBoxFSHideMenuBar.Image Is My.Resources.FS_Collapse_light_DN Then
+        ElseIf wasLight Then
             Me.PictureBoxFSHideMenuBar.Image = _collapse_light
+        Else
+            Me.PictureBoxFSHideMenuBar.Image = _collapse_normal
         End If
 
         TemporarilyHideMenuBar(hide)
