@@ -103,13 +103,13 @@ Partial Public Class RDTabsMain
 
             If TabManagerMain.IsThisPageActive(ALPage) Then
                 ' The Font constructor throws ArgumentException when the family lacks the
-                ' requested style. The fallbacks try GenericSansSerif at size 1, then
+                ' requested style. The fallbacks try bold GenericSansSerif at the current size, then
                 ' GenericMonospace at the current size.
                 Try
                     TPMenuItem.Font = New Drawing.Font(TPMenuItem.Font, Drawing.FontStyle.Bold)
                 Catch ex As ArgumentException
                     Try
-                        TPMenuItem.Font = New Drawing.Font(FontFamily.GenericSansSerif, 1)
+                        TPMenuItem.Font = New Drawing.Font(FontFamily.GenericSansSerif, TPMenuItem.Font.SizeInPoints, Drawing.FontStyle.Bold)
                     Catch ex2 As ArgumentException
                         TPMenuItem.Font = New Drawing.Font(FontFamily.GenericMonospace, TPMenuItem.Font.SizeInPoints)
                     End Try
@@ -228,13 +228,13 @@ Partial Public Class RDTabsMain
 
         ' The path is built from the SystemRoot environment variable.
         TerminalServicesProcess.StartInfo.FileName = Environment.GetEnvironmentVariable("SystemRoot") & "\system32\tsadmin.exe"
-        ' The "runas" verb asks Windows for elevation. A Win32Exception, which includes the user
-        ' declining the elevation prompt, is caught first and shown to no one. Every other failure
-        ' is reported.
+        ' The "runas" verb asks Windows for elevation. The Win32Exception raised when the user
+        ' declines the elevation prompt (ERROR_CANCELLED) is caught first and shown to no one.
+        ' Every other failure is reported.
         TerminalServicesProcess.StartInfo.Verb = "runas"
         Try
             TerminalServicesProcess.Start()
-        Catch ex As Win32Exception
+        Catch ex As Win32Exception When ex.NativeErrorCode = 1223
         Catch ex As Exception
             MessageBox.Show("Cannot start Terminal Services Manager.  Details: " & ex.Message, "RD Tabs", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
