@@ -122,6 +122,9 @@ Public Class SettingsExport
 
                 XmlStream.WriteEndDocument()
 
+                XmlStream.Flush()
+                fs.Flush()
+
                 mb.Display("Settings were successfully exported.", "Export Settings", MessageBoxButtons.OK, MessageBoxIcon.Information, True)
 
             Finally
