@@ -60,8 +60,7 @@ Public Class SettingsImport
                 CompleteSuccess = True
 
                 ' Scans to the root element only. If there is no RDT_Settings element, this
-                ' reads to the end, the property loop finds nothing, and the success message
-                ' is still shown.
+                ' reads to the end and the check after the loop rejects the file.
                 Do While XmlStream.Read
                     If XmlStream.Name = "RDT_Settings" Then
                         If XmlStream.HasAttributes Then
@@ -83,7 +82,7 @@ Public Class SettingsImport
                                 mb.Display("Import File Details..." + vbCrLf + "Computer: " + computer + vbCrLf + "User: " + user + vbCrLf + "RD Tabs Version: " + ver.ToString(3) + vbCrLf + "Date: " + timestamp.ToString + vbCrLf, "", MessageBoxButtons.OK, MessageBoxIcon.None, True)
                             End If
 
-                            If ver > My.Application.Info.Version Then
+                            If DoImport AndAlso ver > My.Application.Info.Version Then
                                 'Version of file is higher
                                 If mb.Display("The import file appears to be from a newer version of RD Tabs. You may be able to import some settings from the newer version, but corruption may occur. Are you absolutely SURE you want to continue?  This is your last chance to cancel!  (File Version: " + ver.ToString(3) + ", Application Version: " + My.Application.Info.Version.ToString(3) + ")", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, IIf(overrideVersionMismatch = True, True, False)) = DialogResult.No Then
                                     DoImport = False
@@ -93,7 +92,7 @@ Public Class SettingsImport
                                 End If
                             End If
 
-                            If ver < My.Application.Info.Version Then
+                            If DoImport AndAlso ver < My.Application.Info.Version Then
                                 'Version of file is lower
                                 If mb.Display("The import file appears to be from an older version of RD Tabs. You likely will be able to import most settings from the older version, but there is still a small chance that corruption may occur. It is much safer to upgrade RD Tabs, export a new settings file from the upgraded version, then import it into this instance. Are you absolutely SURE you want to continue?  This is your last chance to cancel!  (File Version: " + ver.ToString(3) + ", Application Version: " + My.Application.Info.Version.ToString(3) + ")", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, IIf(overrideVersionMismatch = True, True, False)) = DialogResult.No Then
                                     DoImport = False
@@ -112,6 +111,10 @@ Public Class SettingsImport
                         End If
                     End If
                 Loop
+
+                If XmlStream.EOF Then
+                    Throw New XmlException("Missing root node")
+                End If
 
                 If DoImport Then
                     ' ReadElementContentAsString moves past the end tag, and Read then steps

@@ -67,6 +67,12 @@ Public Class CommandLineTests
         Run("IMPORT", "SETTINGS", file & ".rdtas")
         Assert.Equal(33, settings.MRULength)
         Assert.False(settings.WarnClosingTab)
+        ' Well-formed XML without the settings root is refused, not reported as imported.
+        IO.File.WriteAllText(file & ".xml", "<Other/>")
+        Dim before As Integer = Output().Length
+        Run("IMPORT", "SETTINGS", file & ".xml")
+        Assert.Contains("Rolling back changes", Output().Substring(before))
+        Assert.DoesNotContain("Settings were successfully imported.", Output().Substring(before))
     End Sub
 
 End Class
