@@ -104,6 +104,7 @@ Public Class SendReportDialog
     Private delClose As New CloseWindowDelegate(AddressOf CloseWindow)
 
     Private Sub SendReportThread()
+        Dim aborted As Boolean = False
         Try
             ' This keeps the "Please Wait" panel up for at least one second, even when the server
             ' answers at once.
@@ -137,6 +138,7 @@ Public Class SendReportDialog
                     "Details: Communications Failure (2): Invalid response from server"})
             End If
         Catch e As Threading.ThreadAbortException
+            aborted = True
             Return
         Catch e As Exception
             Me.Invoke(delUpdateLabel, New Object() {"Failed to Send Error Report" & vbCrLf & _
@@ -144,7 +146,7 @@ Public Class SendReportDialog
         Finally
             ' This runs after success, failure or error, and turns the waiting panel into a
             ' finished state where Cancel acts as Close.
-            Me.Invoke(delClose)
+            If Not aborted Then Me.Invoke(delClose)
         End Try
     End Sub
 
