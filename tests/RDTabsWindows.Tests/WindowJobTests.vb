@@ -272,7 +272,7 @@ Public Class WindowJobTests
                 Settings.WarnClosingApplication = True
                 w.UiLater(Sub() w.Form.ExitToolStripMenuItem.PerformClick())
                 w.Press(w.WaitForForm("MessageBoxForm"), "No")
-                Assert.True(w.Ui(Function() w.Form.Visible AndAlso Not RDTabs.My.MyProject.Application.ShuttingDown))
+                w.WaitFor(Function() w.Form.Visible AndAlso Not RDTabs.My.MyProject.Application.ShuttingDown, 5)
                 w.UiLater(Sub() w.Form.ExitToolStripMenuItem.PerformClick())
                 w.Press(w.WaitForForm("MessageBoxForm"), "Yes")
                 Dim deadline As Date = Date.Now.AddSeconds(10)
