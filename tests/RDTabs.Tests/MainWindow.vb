@@ -84,6 +84,14 @@ Public Class MainWindow
            End Sub)
     End Sub
 
+    ''' <summary>Presses a dialog's button and lets the code that opened it finish: Mono may run the next call inside the
+    ''' dialog's loop, and its settings are not thread-safe.</summary>
+    Public Sub PressAndSettle(ByVal f As Form, ByVal buttonText As String)
+        Press(f, buttonText)
+        WaitFor(Function() Not f.Visible)
+        Thread.Sleep(500)
+    End Sub
+
     Public Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Dim list As New List(Of Control)
         For Each child As Control In c.Controls

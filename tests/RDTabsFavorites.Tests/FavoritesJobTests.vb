@@ -112,7 +112,7 @@ Public Class FavoritesJobTests
             w.Ui(Sub() mv.TreeViewFolders.SelectedNode = Node(mv.TreeViewFolders, "MoveLab"))
             w.Press(mv, "Select")
             w.WaitFor(Function() Favorite("movefav").EncodedFavoriteFolderPath = "ROOT\MoveLab")
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
             w.WaitFor(Function() MenuItem(w, "MoveLab", "movefav") IsNot Nothing)
             Assert.Equal("127.0.0.1", Favorite("movefav").ServerName)
         End Using
@@ -248,7 +248,7 @@ Public Class FavoritesJobTests
             w.WaitFor(Function() Favorite("editfav2") IsNot Nothing)
             Assert.Null(Favorite("editfav"))
             Assert.Equal("ROOT\EditLab", Favorite("editfav2").EncodedFavoriteFolderPath)
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
     End Sub
 
@@ -274,7 +274,7 @@ Public Class FavoritesJobTests
             w.Press(w.WaitForForm("MessageBoxForm"), "Yes")
             w.WaitFor(Function() Favorite("b1").RDPPort = 3390 AndAlso Favorite("b2").RDPPort = 3390)
             Assert.Equal("b1", Favorite("b1").FavoriteName)
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
     End Sub
 
@@ -290,7 +290,7 @@ Public Class FavoritesJobTests
             w.WaitFor(Function() ChildFolder("DelLab") Is Nothing)
             Assert.Null(Favorite("delfav"))
             Assert.Null(Favorite("delfav2"))
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
     End Sub
 
@@ -309,7 +309,7 @@ Public Class FavoritesJobTests
             Assert.Equal("ROOT\RenProd", Favorite("renfav").EncodedFavoriteFolderPath)
             Assert.Equal("ROOT\RenProd\Sub", Favorite("rensubfav").EncodedFavoriteFolderPath)
             Assert.NotNull(ChildFolder("RenProd", "Sub"))
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
     End Sub
 
@@ -326,7 +326,7 @@ Public Class FavoritesJobTests
             w.WaitFor(Function() Favorite("dupfav.1") IsNot Nothing)
             Assert.Equal("ROOT\DupLab", Favorite("dupfav.1").EncodedFavoriteFolderPath)
             Assert.Equal(3391, Favorite("dupfav.1").RDPPort)
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
     End Sub
 
@@ -353,7 +353,7 @@ Public Class FavoritesJobTests
             w.WaitFor(Function() Favorite("expfav") IsNot Nothing)
             Assert.Equal("ROOT\ExpLab", Favorite("expfav").EncodedFavoriteFolderPath)
             Assert.Equal(count + 1, Settings.FavoritesCollection.FavoritesList.Count)
-            w.Press(m, "Close")
+            w.PressAndSettle(m, "Close")
         End Using
         IO.File.Delete(file)
     End Sub

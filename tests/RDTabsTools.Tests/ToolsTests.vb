@@ -41,13 +41,6 @@ Public Class ToolsTests
         Return text
     End Function
 
-    ''' <summary>Presses a dialog's button and lets the code that opened it finish: Mono's settings are not thread-safe.</summary>
-    Private Shared Sub PressAndSettle(ByVal w As MainWindow, ByVal f As Form, ByVal buttonText As String)
-        w.Press(f, buttonText)
-        w.WaitFor(Function() Not f.Visible)
-        Threading.Thread.Sleep(500)
-    End Sub
-
     Private Shared Function Find(Of T As Control)(ByVal f As Form, ByVal name As String) As T
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
@@ -147,7 +140,7 @@ Public Class ToolsTests
                      Find(Of CheckBox)(d, "CheckBoxWarningClosingTab").Checked = False
                      Find(Of CheckBox)(d, "CheckBoxShowIconInTaskTray").Checked = True
                  End Sub)
-            PressAndSettle(w, d, "OK")
+            w.PressAndSettle(d, "OK")
             Assert.False(Settings.WarnClosingTab)
             w.WaitFor(Function() w.Form.NotifyIconRDTabs.Visible)
             Dim config As String = Directory.GetFiles(Environment.GetEnvironmentVariable("HOME"), "user.config", SearchOption.AllDirectories)(0)
@@ -156,7 +149,7 @@ Public Class ToolsTests
             w.UiLater(Sub() w.Form.OptionsToolStripMenuItem.PerformClick())
             d = w.WaitForForm("Options")
             w.Ui(Sub() Find(Of CheckBox)(d, "CheckBoxWarningClosingTab").Checked = True)
-            PressAndSettle(w, d, "Cancel")
+            w.PressAndSettle(d, "Cancel")
             Assert.False(Settings.WarnClosingTab)
         End Using
     End Sub
@@ -201,7 +194,7 @@ Public Class ToolsTests
             w.Ui(Sub() w.Form.ShowRDTabsToolStripMenuItem.PerformClick())
             Assert.True(w.Ui(Function() w.Form.Visible))
             w.UiLater(Sub() w.Form.OptionsToolStripMenuItem1.PerformClick())
-            PressAndSettle(w, w.WaitForForm("Options"), "Cancel")
+            w.PressAndSettle(w.WaitForForm("Options"), "Cancel")
         End Using
     End Sub
 
@@ -220,7 +213,7 @@ Public Class ToolsTests
             w.UiLater(raise)
             Dim d As Form = w.WaitForForm("TSGatewayIsDisabledWarning")
             w.Ui(Sub() DirectCast(d, RDTabs.TSGatewayIsDisabledWarning).CheckBoxDoNotWarn.Checked = True)
-            PressAndSettle(w, d, "OK")
+            w.PressAndSettle(d, "OK")
             Assert.False(Settings.WarnTSGatewayDisabled)
             w.Ui(raise)
         End Using
