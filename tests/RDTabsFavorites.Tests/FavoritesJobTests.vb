@@ -91,7 +91,7 @@ Public Class FavoritesJobTests
         Return RDPFavorites.FavoritesFolder.GetFolderNodeFromPathArray({"ROOT"}.Concat(path).ToArray(), Settings.FavoritesFolders, 0)
     End Function
 
-    ''' <summary>J25, J29, J31: a new folder, a new favorite at the top, then the favorite moved into the folder.</summary>
+    ''' <summary>A new folder, a new favorite at the top, then the favorite moved into the folder.</summary>
     <Fact>
     Public Sub ManageFavoritesAddsAFolderAndMovesAFavoriteIntoIt()
         Using w As New MainWindow()
@@ -118,7 +118,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J02: the favorites directly in the start-up folder open (and connect) as the window starts.</summary>
+    ''' <summary>The favorites directly in the start-up folder open (and connect) as the window starts.</summary>
     <Fact>
     Public Sub StartOpensTheFavoritesOfTheStartUpFolder()
         Dim a As Net.Sockets.TcpListener = MainWindow.StartServer(), b As Net.Sockets.TcpListener = MainWindow.StartServer(), c As Net.Sockets.TcpListener = MainWindow.StartServer()
@@ -141,7 +141,7 @@ Public Class FavoritesJobTests
         End Try
     End Sub
 
-    ''' <summary>J16: the active tab's connection is saved as a favorite in the folder picked.</summary>
+    ''' <summary>The active tab's connection is saved as a favorite in the folder picked.</summary>
     <Fact>
     Public Sub SaveActiveTabToFavoritesAddsItToThePickedFolder()
         Using w As New MainWindow()
@@ -157,7 +157,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J23: clicking a favorite in the menu connects the active tab to it.</summary>
+    ''' <summary>Clicking a favorite in the menu connects the active tab to it.</summary>
     <Fact>
     Public Sub FavoriteMenuItemConnectsTheActiveTab()
         Dim server As Net.Sockets.TcpListener = MainWindow.StartServer()
@@ -171,7 +171,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J24: opening a folder opens a tab for each favorite directly in it.</summary>
+    ''' <summary>Opening a folder opens a tab for each favorite directly in it.</summary>
     <Fact>
     Public Sub FolderMenuItemOpensEveryFavoriteOfTheFolder()
         Dim a As Net.Sockets.TcpListener = MainWindow.StartServer(), b As Net.Sockets.TcpListener = MainWindow.StartServer(), c As Net.Sockets.TcpListener = MainWindow.StartServer()
@@ -188,7 +188,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J23, J24: a favorite, and each favorite of a folder, opened in a new pane connect there.</summary>
+    ''' <summary>A favorite, and each favorite of a folder, opened in a new pane connect there.</summary>
     <Fact>
     Public Sub FavoritesOpenedInANewPaneConnect()
         Dim a As Net.Sockets.TcpListener = MainWindow.StartServer(), b As Net.Sockets.TcpListener = MainWindow.StartServer(), c As Net.Sockets.TcpListener = MainWindow.StartServer()
@@ -206,7 +206,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J23: Shift+F10 in the favorites menu offers the choices of the selected favorite, and they open it.</summary>
+    ''' <summary>Shift+F10 in the favorites menu offers the choices of the selected favorite, and they open it.</summary>
     <Fact>
     Public Sub KeyboardChoicesOpenTheSelectedFavorite()
         Dim first As Net.Sockets.TcpListener = MainWindow.StartServer(), second As Net.Sockets.TcpListener = MainWindow.StartServer()
@@ -230,7 +230,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J26: a favorite's edit renames it; the editor's link shows and copies its folder path.</summary>
+    ''' <summary>A favorite's edit renames it; the editor's link shows and copies its folder path.</summary>
     <Fact>
     Public Sub EditFavoriteRenamesItAndCopiesItsFolderPath()
         Using w As New MainWindow()
@@ -252,7 +252,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J27: a ticked property is set on every favorite of a folder and its subfolders.</summary>
+    ''' <summary>A ticked property is set on every favorite of a folder and its subfolders.</summary>
     <Fact>
     Public Sub BatchEditSetsTheTickedPropertyOnEveryFavoriteOfTheFolder()
         Using w As New MainWindow()
@@ -278,7 +278,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J28: deleting a folder, once confirmed, removes it, its subfolders and their favorites.</summary>
+    ''' <summary>Deleting a folder, once confirmed, removes it, its subfolders and their favorites.</summary>
     <Fact>
     Public Sub DeleteFolderRemovesItsFavorites()
         Using w As New MainWindow()
@@ -294,7 +294,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J30: a renamed folder keeps its favorites and subfolders.</summary>
+    ''' <summary>A renamed folder keeps its favorites and subfolders.</summary>
     <Fact>
     Public Sub RenameFolderKeepsItsFavoritesAndSubfolders()
         Using w As New MainWindow()
@@ -313,7 +313,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J32: a favorite duplicated into its own folder gets the name "name.1".</summary>
+    ''' <summary>A favorite duplicated into its own folder gets the name "name.1".</summary>
     <Fact>
     Public Sub DuplicateFavoriteIntoItsFolderNumbersTheCopy()
         Using w As New MainWindow()
@@ -330,7 +330,7 @@ Public Class FavoritesJobTests
         End Using
     End Sub
 
-    ''' <summary>J33, J34: exported favorites, without passwords, come back by import.</summary>
+    ''' <summary>Exported favorites, without passwords, come back by import.</summary>
     <Fact>
     Public Sub ExportedFavoritesImportBackWithoutPasswords()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xml")
@@ -358,7 +358,7 @@ Public Class FavoritesJobTests
         IO.File.Delete(file)
     End Sub
 
-    ''' <summary>J40: F2 saves the edited default connection; Cancel leaves it as it was.</summary>
+    ''' <summary>F2 saves the edited default connection; Cancel leaves it as it was.</summary>
     <Fact>
     Public Sub DefaultConnectionPropertiesAreSavedOnlyBySave()
         Using w As New MainWindow()
