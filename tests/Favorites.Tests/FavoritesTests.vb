@@ -208,7 +208,7 @@ Public Class FavoritesTests
     <Fact>
     Public Sub KeysCollectionReadsTheDefaultValueOfItsSetting()
         ' The default as the attribute in the program's Settings.Designer.vb spells it: VB string literals and ChrW calls.
-        Dim designer As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(FavoritesTests).Assembly.Location), "../../../008_RDTabs/src/My/Settings.Designer.vb"))
+        Dim designer As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(FavoritesTests).Assembly.Location), "../../../RDTabs/src/My/Settings.Designer.vb"))
         Dim expression As String = Regex.Match(designer, "DefaultSettingValueAttribute\(((?:(?!\)>).)*)\)>\s*_\s*Public ReadOnly Property SysKey_FirstKeyList", RegexOptions.Singleline).Groups(1).Value
         Dim xml As String = String.Concat(Regex.Matches(expression, """((?:[^""]|"""")*)""|ChrW\((\d+)\)").Cast(Of Match).Select(Function(m) If(m.Groups(2).Success, ChrW(CInt(m.Groups(2).Value)).ToString(), m.Groups(1).Value.Replace("""""", """"))))
         ' The settings system turns the default into a value the way My.Settings does.
