@@ -71,7 +71,7 @@ Public Class WindowJobTests
             Assert.Equal(2, w.Ui(Function() w.Form.NumberOfOpenTabs))
             Dim p As Page = w.Ui(Function() ft.GetPage())
             ' The dock item of the window's system menu arrives as WM_SYSCOMMAND.
-            w.Ui(Sub() ft.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ft, {Message.Create(ft.Handle, &H112, New IntPtr(1069), IntPtr.Zero)}))
+            w.Ui(Sub() ft.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ft, {Message.Create(ft.Handle, FloatingTab.WM_SYSCOMMAND, New IntPtr(FloatingTab.NEWMENU_Dock), IntPtr.Zero)}))
             w.WaitFor(Function() FormOf("FloatingTab") Is Nothing)
             Assert.Contains(p, w.Ui(Function() Tabs(w).FindFirstPageGroup().Pages))
             Assert.Equal(2, w.Ui(Function() w.Form.NumberOfOpenTabs))
@@ -89,7 +89,7 @@ Public Class WindowJobTests
                 ' The refused close ends once the message box's loop has returned.
                 w.WaitFor(Function() FormOf("MessageBoxForm") Is Nothing)
                 Threading.Thread.Sleep(500)
-                w.Ui(Sub() ft.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ft, {Message.Create(ft.Handle, &H112, New IntPtr(1069), IntPtr.Zero)}))
+                w.Ui(Sub() ft.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ft, {Message.Create(ft.Handle, FloatingTab.WM_SYSCOMMAND, New IntPtr(FloatingTab.NEWMENU_Dock), IntPtr.Zero)}))
                 w.WaitFor(Function() FormOf("FloatingTab") Is Nothing)
             End Using
             server.Stop()
