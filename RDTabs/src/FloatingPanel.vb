@@ -510,9 +510,8 @@ Public Class FloatingPanel
         ' A sticky hide takes effect only while the form is borderless, which means full screen. A
         ' request to hide in a normal window is treated as a request to show.
         Dim enable_me As Boolean = enabled And Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-        Dim currentImage As Image = PictureBoxFSHideMenuBar.Image
-        Dim wasDark As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_dark
-        Dim wasLight As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_light
+        Dim wasDark As Boolean = PictureBoxFSHideMenuBar.Image Is _collapse_dark
+        Dim wasLight As Boolean = PictureBoxFSHideMenuBar.Image Is _collapse_light
         If enable_me Then
             _isMenuHidden = True
             _collapse_normal = My.Resources.FS_Collapse_DN

@@ -39,9 +39,8 @@ Partial Public Class RDTabsMain
         ' Hiding applies only when borderless. In a sizable window a request to hide shows the
         ' menu instead.
         Dim hide As Boolean = enabled And (Me.FormBorderStyle = FormBorderStyle.None)
-        Dim currentImage As Image = Me.PictureBoxFSHideMenuBar.Image
-        Dim wasDark As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_dark
-        Dim wasLight As Boolean = currentImage IsNot Nothing AndAlso currentImage Is _collapse_light
+        Dim wasDark As Boolean = Me.PictureBoxFSHideMenuBar.Image Is _collapse_dark
+        Dim wasLight As Boolean = Me.PictureBoxFSHideMenuBar.Image Is _collapse_light
 
         If hide Then
             _isMenuHidden = True
