@@ -213,6 +213,7 @@ Public Class RDTabPanelManager
                 Else
                     sb.AppendLine("RDTabPanelManager.CreateTab: Do not connect now.")
                 End If
+                Return newPage
             Else
                 sb.AppendLine("RDTabPanelManager.CreateTab: RDP control is NULL.")
             End If

@@ -41,6 +41,9 @@ Public Class WindowJobTests
             Assert.Equal(2, pages.Count)
             Assert.Same(pages(1), w.Ui(Function() Tabs(w).ActivePage))
             Assert.Equal(Settings.DisplayNameNewConnection, w.Ui(Function() pages(1).Name))
+            ' The manager hands back the page it put in the pane.
+            Dim created As Page = w.Ui(Function() Tabs(w).CreateTab(Nothing, False, Nothing, False, False, True))
+            Assert.Same(created, w.Ui(Function() Tabs(w).ActivePage))
         End Using
     End Sub
 
