@@ -84,7 +84,7 @@ Public Class RDTabPanelManager
         Else
             Dim newPage As NorveTec.TabPanel.Page = Me.CreateTab(Nothing, False, prop, False, True, isTabConsideredNew)
             PageGroupSplitter1_DetachTabRequested(Me, New NorveTec.TabPanel.TabCloseDetachEventArgs(newPage, False))
-            If connectNow Then newPage.RDPRef.CallConnect()
+            If connectNow AndAlso newPage IsNot Nothing Then newPage.RDPRef.CallConnect()
             Return newPage
         End If
     End Function
@@ -372,8 +372,13 @@ Public Class RDTabPanelManager
             e.ThisPage.UnClosePage()
         Else
             ' With no page given, a new unbound tab with the default connection is created.
-            ' CreateTab returns Nothing once MaxTabCount is reached.
-            ftab.SetPage(Me.CreateTab(Nothing, False, My.Settings.DefaultConnection, False, True, True))
+            ' CreateTab returns Nothing once MaxTabCount is reached; then no window opens.
+            Dim newPage As NorveTec.TabPanel.Page = Me.CreateTab(Nothing, False, My.Settings.DefaultConnection, False, True, True)
+            If newPage Is Nothing Then
+                ftab.Dispose()
+                Exit Sub
+            End If
+            ftab.SetPage(newPage)
         End If
         Me._floatingTabs.Add(ftab)
         AddHandler ftab.Activated, AddressOf Me.FloatingTab_Activated

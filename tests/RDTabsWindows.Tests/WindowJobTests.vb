@@ -96,6 +96,17 @@ Public Class WindowJobTests
                 w.WaitFor(Function() FormOf("FloatingTab") Is Nothing)
             End Using
             server.Stop()
+
+            ' At the tab limit neither a new floating tab nor a favorite opened floating and connected opens a window.
+            Dim cap = GetType(RDTabs.My.MyApplication).GetField("_maxTabCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            w.Ui(Sub() cap.SetValue(RDTabs.My.MyProject.Application, RDTabs.My.MyProject.Application.TabCount))
+            Try
+                w.Ui(Sub() w.Form.DetachedFloatingToolStripMenuItem.PerformClick())
+                w.Ui(Sub() Tabs(w).CreateNewFloatingTab(New RDPProp.RDPConnectionProperties With {.ServerName = "127.0.0.1"}, True))
+                Assert.Null(w.Ui(Function() FormOf("FloatingTab")))
+            Finally
+                w.Ui(Sub() cap.SetValue(RDTabs.My.MyProject.Application, UInteger.MaxValue))
+            End Try
         End Using
     End Sub
 
