@@ -680,10 +680,10 @@ Public Class RDTabPanelManager
 
     ''' <summary>
     ''' This switches between the docked active page and the last activated floating tab. It needs
-    ''' both an active page and at least one floating tab.
+    ''' both an active page and that floating tab still open.
     ''' </summary>
     Public Sub ToggleDetachedDocked()
-        If Me.pActivePage IsNot Nothing AndAlso Me._floatingTabs.Count > 0 Then
+        If Me.pActivePage IsNot Nothing AndAlso Me._floatingTabs.Contains(Me._activeFloatingTab) Then
             If Me._floatedTabsAreActive Then
                 Me.pActivePage.RaiseSetFocusToMeEvent()
             Else

@@ -97,6 +97,16 @@ Public Class WindowJobTests
             End Using
             server.Stop()
 
+            ' Switching between docked and floating after the last activated floating tab closed leaves the focus where it is.
+            w.Ui(Sub() Tabs(w).CreateNewFloatingTab())
+            w.Ui(Sub() Tabs(w).CreateNewFloatingTab())
+            Dim last As FloatingTab = w.Ui(Function() Application.OpenForms.OfType(Of FloatingTab).Last())
+            w.Ui(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(last, {EventArgs.Empty}))
+            w.Ui(Sub() last.Close())
+            w.Ui(Sub() Tabs(w).ToggleDetachedDocked())
+            Assert.Single(w.Ui(Function() Application.OpenForms.OfType(Of FloatingTab).ToList()))
+            w.Ui(Sub() Application.OpenForms.OfType(Of FloatingTab).Single().Close())
+
             ' At the tab limit neither a new floating tab nor a favorite opened floating and connected opens a window.
             Dim cap = GetType(RDTabs.My.MyApplication).GetField("_maxTabCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             w.Ui(Sub() cap.SetValue(RDTabs.My.MyProject.Application, RDTabs.My.MyProject.Application.TabCount))
