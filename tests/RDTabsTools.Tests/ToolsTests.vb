@@ -51,6 +51,8 @@ Public Class ToolsTests
         Using w As New MainWindow()
             w.Ui(Sub() w.Form.RemoteComputerInformationToolStripMenuItem.PerformClick())
             Dim d As Form = w.WaitForForm("RemoteComputerInfoDialog")
+            ' Mono shows the form before its thread has created the handle that Invoke needs.
+            w.WaitFor(Function() d.IsHandleCreated)
             Assert.True(d.InvokeRequired)
             Assert.Equal(2, CInt(d.Invoke(Function()
                                                Find(Of TextBox)(d, "TextBoxComputer").Text = "ts1"
