@@ -99,6 +99,8 @@ Public Class FavoritesJobTests
             Dim nf As Form = Open(w, m.ButtonNewFolder, "ManageFavorites_NewFolder")
             SetField(w, nf, "TextBoxFolderName", "MoveLab")
             w.Press(nf, "OK")
+            ' Mono may run the next click inside the folder dialog's loop, before the folder is added and the list reloaded.
+            w.WaitFor(Function() ChildFolder("MoveLab") IsNot Nothing)
 
             Dim ed As Form = Open(w, m.ButtonNewFavorite, "RDPPropertiesEditor")
             SetField(w, ed, "ServerName", "127.0.0.1")
