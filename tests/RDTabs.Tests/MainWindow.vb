@@ -16,7 +16,9 @@ Public Class MainWindow
     Private ReadOnly _thread As Thread
 
     Public Sub New(ParamArray args As String())
-        ' A test reads no RDTabs.exe.config: the update and error-report servers are pointed at this machine here.
+        ' A test reads no RDTabs.exe.config: the update and error-report servers are pointed at this machine here, and the
+        ' first start's settings upgrade, whose reload would undo that and every unsaved setting of a test, is skipped.
+        RDTabs.My.MySettings.Default.UpgradeOldSettings = False
         If Not RDTabs.My.MySettings.Default.UpdateURL.StartsWith("http://127.0.0.1") Then
             RDTabs.My.MySettings.Default("UpdateURL") = "http://127.0.0.1:8765/tech/tools/rdtabs/checkver.aspx"
             RDTabs.My.MySettings.Default("ErrorReportURL") = "http://127.0.0.1:8765/tech/tools/ErrorReport.aspx"

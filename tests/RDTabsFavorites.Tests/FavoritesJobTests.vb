@@ -372,8 +372,7 @@ Public Class FavoritesJobTests
 
             ed = Open(w, w.Form.DefaultConnectionPropertiesToolStripMenuItem, "RDPPropertiesEditor")
             SetField(w, ed, "UserName", "dave")
-            w.Press(ed, "Cancel")
-            w.WaitFor(Function() Not ed.Visible)
+            w.PressAndSettle(ed, "Cancel")
             Assert.Equal("carol", Settings.DefaultConnection.UserName)
         End Using
     End Sub

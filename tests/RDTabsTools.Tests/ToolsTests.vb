@@ -37,7 +37,7 @@ Public Class ToolsTests
     Private Shared Function CloseBox(ByVal w As MainWindow) As String
         Dim box As Form = w.WaitForForm("MessageBoxForm")
         Dim text As String = BoxText(box)
-        w.Press(box, "OK")
+        w.PressAndSettle(box, "OK")
         Return text
     End Function
 
@@ -51,9 +51,9 @@ Public Class ToolsTests
         Using w As New MainWindow()
             w.Ui(Sub() w.Form.RemoteComputerInformationToolStripMenuItem.PerformClick())
             Dim d As Form = w.WaitForForm("RemoteComputerInfoDialog")
-            ' Mono shows the form before its thread has created the handle that Invoke needs.
-            w.WaitFor(Function() d.IsHandleCreated)
-            Assert.True(d.InvokeRequired)
+            ' Mono shows the form before its thread has created the handle that Invoke needs; once it has, the window's
+            ' own thread (where WaitFor asks) must Invoke the dialog.
+            w.WaitFor(Function() d.InvokeRequired)
             Assert.Equal(2, CInt(d.Invoke(Function()
                                                Find(Of TextBox)(d, "TextBoxComputer").Text = "ts1"
                                                Find(Of Button)(d, "ButtonQuery").PerformClick()
@@ -92,7 +92,7 @@ Public Class ToolsTests
             w.UiLater(Sub() w.Form.RDTabsUpdateToolStripMenuItem.PerformClick())
             Dim d As Form = w.WaitForForm("CheckForUpdate")
             Assert.Equal("RD Tabs Update", d.Text)
-            w.Press(d, "Close")
+            w.PressAndSettle(d, "Close")
         End Using
     End Sub
 
@@ -173,7 +173,7 @@ Public Class ToolsTests
             Dim d As Form = w.WaitForForm("About")
             Assert.Equal("Using RDP Control: Client 6 - Server 2008" & vbNewLine & "Compiled CPU Platform: x64" & vbNewLine & "Open Tabs: 1" & vbNewLine & "Cached Tabs: 0", w.Ui(Function() Find(Of Label)(d, "LabelRDPVersion").Text))
             Assert.Equal("Version 2.1.0", w.Ui(Function() Find(Of Label)(d, "LabelVersion").Text))
-            w.Press(d, "Close")
+            w.PressAndSettle(d, "Close")
         End Using
     End Sub
 
@@ -184,7 +184,7 @@ Public Class ToolsTests
             w.Ui(Sub() w.Form.ViewConsoleWindowOutputToolStripMenuItem.PerformClick())
             Dim d As Form = w.WaitForForm("ConsoleWindow")
             w.WaitFor(Function() Find(Of TextBox)(d, "TextBoxConsole").Text.Contains("hello console"))
-            w.Ui(Sub() d.Close())
+            ' It is left open: its FormClosing disposes it, and Mono may then still paint it, which ends the test process.
         End Using
     End Sub
 
@@ -239,7 +239,7 @@ Public Class ToolsTests
                 Assert.True(crash.ExitApplication)
                 ' The handler ends the process once the dialog closes; the test keeps it running.
                 crash.ExitApplication = False
-                w.Press(d, "Close")
+                w.PressAndSettle(d, "Close")
             End Using
         Finally
             server.Kill()
